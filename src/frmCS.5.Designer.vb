@@ -1,0 +1,49 @@
+Partial Class frmCS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PlayFeaturedArtistButton As System.Windows.Forms.Button
+    Friend WithEvents FeaturedArtistBlockLabel As System.Windows.Forms.Label
+    Friend WithEvents Flinkz As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinky As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkx As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkw As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkv As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinku As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkt As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinks As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkr As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkq As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkp As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinko As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkn As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkm As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkl As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkk As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkj As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinki As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkh As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkg As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkf As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinke As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkc As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinkb As System.Windows.Forms.LinkLabel
+    Friend WithEvents Flinka As System.Windows.Forms.LinkLabel
+    Friend WithEvents PrevFeaturedArtistButton As System.Windows.Forms.Button
+    Friend WithEvents NextFeaturedArtistButton As System.Windows.Forms.Button
+    Friend WithEvents FeaturedBuyNowbutton As System.Windows.Forms.Button
+    Friend WithEvents InetFeaturedArtist As AxInetCtlsObjects.AxInet
+    Friend WithEvents InetFeaturedSongs As AxInetCtlsObjects.AxInet
+    Friend WithEvents Podcastpage As System.Windows.Forms.TabPage
+    Friend WithEvents MyCurrentPodCastBlock As System.Windows.Forms.TextBox
+    Friend WithEvents MyCurrentPodCastBlockLabel As System.Windows.Forms.Label
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents PodCastView As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader26 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents InetPodCastTracks As AxInetCtlsObjects.AxInet
+    Friend WithEvents InetPodCasts As AxInetCtlsObjects.AxInet
+    Friend WithEvents PodCastTrackView As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader27 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PlayPodCastButton As System.Windows.Forms.Button
+    Friend WithEvents PrevPodCastButton As System.Windows.Forms.Button
+    Friend WithEvents NextPodCastButton As System.Windows.Forms.Button
+End Class
