@@ -103,7 +103,7 @@ Public Shared DemoKey1, DemoKey2, AuthorizeFile As String
         For x = 1 To 145
             i = i & vbNullChar
         Next
-        x = GetWindowsDirectory(i, 145)
+        i = Environment.GetEnvironmentVariable("SystemRoot") : x = Len(i)
         i = Left(i, x)
         If Microsoft.VisualBasic.Right(i, 1) <> "\" Then
             GetWindowsDir = i & "\"

@@ -351,7 +351,7 @@ Partial Public Class frmCS
         For i = 0 To PodCastArray.GetUpperBound(0)
             If PodCastArray(i).isLocal Then
                 Try
-                    PodCastView.Items(PodCastArray(i).ChannelID).Remove()
+                    PodCastView.Items(PodCastArray(i).ChannelID.ToString).Remove()
                 Catch ex As Exception
                 End Try
             End If

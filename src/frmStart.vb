@@ -38,13 +38,13 @@ Public Class frmStart
         Dim lpFilename As String
         Dim DirName As String = ""
         bFound = False
-        DirName = System.Environment.SystemDirectory
+        DirName = Environment.GetEnvironmentVariable("SystemRoot") & "\system32"
         If DirName.EndsWith("\") Then DirName = Mid(DirName, 1, DirName.Length - 1)
         DirName = Mid(DirName, 1, DirName.LastIndexOf("\"))
         If System.IO.Directory.Exists(DirName & "\SysWOW64") Then
             DirName = DirName & "\SysWOW64"
         Else
-            DirName = System.Environment.SystemDirectory
+            DirName = Environment.GetEnvironmentVariable("SystemRoot") & "\system32"
         End If
 
         If System.IO.Directory.Exists(DirName & "\macromed\Flash") Then DirName = DirName & "\macromed\Flash"

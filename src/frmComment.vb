@@ -1,0 +1,3 @@
+Public Class frmComment
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmRate
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmVideoCode
+
+End Class
