@@ -68,7 +68,7 @@ Partial Module TvModule
         If tForm.sharetracklabel.forecolor = Color.White Then
             Try
                 If QTI Then
-                    MyURL = frmTVQT.TvBox.currentMedia.sourceURL
+                    MyURL = frmTVQT.QTBox.FileName
                 Else
                     MyURL = frmTV.TvBox.currentMedia.sourceURL
                 End If

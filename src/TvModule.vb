@@ -32,7 +32,7 @@ Partial Module TvModule
             End If
             Dim urlstr As Long
             urlstr = frmCSWindow.ChannelsByName.SelectedItems.Item(0).Tag.ToString
-        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "chan" Then
+        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "radio" Then
             If frmCSWindow.RadioView.Items.Count = 0 Then Return
             Dim mySelectedIndices As ListView.SelectedIndexCollection = New ListView.SelectedIndexCollection(frmCSWindow.RadioView)
 
@@ -164,7 +164,7 @@ Partial Module TvModule
                 mySelectedIndices.Add(holdlong - 1)
             End If
 
-        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "chan" Then
+        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "radio" Then
             If frmCSWindow.RadioView.Items.Count = 0 Then Return
 
             Dim mySelectedIndices As ListView.SelectedIndexCollection = New ListView.SelectedIndexCollection(frmCSWindow.RadioView)
@@ -475,6 +475,179 @@ Partial Module TvModule
         ' The audio panel fills the gap above the box and overlaps it by 3 pixels, e.g. 120 + 3 =
         ' 123.
         frmTVQT.AudioPanel.Height = (QTBoxHeight - frmTVQT.QTBox.Height) + 3
+    End Sub
+
+    ''' <summary>
+    ''' Plays the selected entry of the channel browser's selected tab. On a list tab that is the
+    ''' list's selected row, whose Tag is its index into the tab's array. On the Video tab it is
+    ''' the selected play-list tile, else the selected search tile.
+    ''' </summary>
+    Friend Sub StartChannel()
+        Dim Chan As tChannels
+        Dim LinkType As String = frmCSWindow.TabControl1.SelectedTab.Tag.ToString
+        Dim Address As String
+        Select Case LinkType
+            Case "fav"
+                If frmCSWindow.ChannelsByName.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.Channels(CInt(frmCSWindow.ChannelsByName.SelectedItems(0).Tag))
+                ' Favourites hold both kinds; audio only counts as radio, as in frmCS's Share.
+                If Chan.ChannelAudioOnly = 1 Then LinkType = "favradio" Else LinkType = "favtv"
+            Case "radio"
+                If frmCSWindow.RadioView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.RadioArray(CInt(frmCSWindow.RadioView.SelectedItems(0).Tag))
+            Case "tv"
+                If frmCSWindow.TVView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.TVArray(CInt(frmCSWindow.TVView.SelectedItems(0).Tag))
+            Case "videocodes"
+                If frmCSWindow.VideoCodeSongView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.Vids(CInt(frmCSWindow.VideoCodeSongView.SelectedItems(0).Tag))
+            Case "featuredartists"
+                If frmCSWindow.FeaturedSongView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.FeaturedSongs(CInt(frmCSWindow.FeaturedSongView.SelectedItems(0).Tag))
+            Case "adultvideo"
+                If frmCSWindow.AdultVideoView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.AdultVideoArray(CInt(frmCSWindow.AdultVideoView.SelectedItems(0).Tag))
+            Case "podcasts"
+                If frmCSWindow.PodCastTrackView.SelectedItems.Count = 0 Then Exit Sub
+                Chan = frmCSWindow.PodCastTrackArray(CInt(frmCSWindow.PodCastTrackView.SelectedItems(0).Tag))
+                ' Shown as "track of podcast": the track goes to the description label.
+                Chan.ChannelDescription = Chan.ChannelName
+                Chan.ChannelName = frmCSWindow.PodCastView.SelectedItems(0).Text
+            Case "video"
+                If frmCSWindow.SelectedPlayListItem > -1 Then
+                    ' A play-list tile's Tag is its index into PlayListArray.
+                    Chan = frmCSWindow.PlayListArray(CInt(frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)(0).Tag))
+                ElseIf frmCSWindow.SelectedSearchListItem > -1 Then
+                    Chan = GetSearchArrayObject("SearchList_" & frmCSWindow.SelectedSearchListItem)
+                Else
+                    Exit Sub
+                End If
+            Case Else
+                Exit Sub
+        End Select
+
+        ' LastLinkStarted is "type<url>address". The readers take the id after the first or the
+        ' last "=", so radio and TV addresses end before their "&login=...&p=..." part. Podcasts
+        ' carry "</url><id>podcast id</id>" as well, as frmCS's podcast comments do.
+        Select Case LinkType
+            Case "favradio", "favtv", "radio", "tv"
+                Address = Mid(Chan.ChannelURL, 1, InStr(Chan.ChannelURL & "&", "&") - 1)
+            Case "podcasts"
+                Address = Chan.ChannelURL & "</url><id>" & frmCSWindow.PodCastArray(CInt(frmCSWindow.PodCastView.SelectedItems(0).Tag)).ChannelID & "</id>"
+            Case Else
+                Address = Chan.ChannelURL
+        End Select
+        PlayEntry(Chan, LinkType & "<url>" & Address)
+    End Sub
+
+    ''' <summary>
+    ''' Puts the entry on the TV window, turns its actions on and hands the player the saved local
+    ''' copy when that file exists, else ChannelURL. Share stays grey for the types that
+    ''' ShareTrackLabel_Click builds no link for.
+    ''' </summary>
+    Private Sub PlayEntry(ByVal Chan As tChannels, ByVal Link As String)
+        Dim Url As String = Chan.ChannelURL
+        If IO.File.Exists(Chan.ChannelLocalUrl) Then Url = Chan.ChannelLocalUrl
+        Dim UrlColor As Color = Color.LightGray
+        If Len(Chan.LinkURL) > 0 Then UrlColor = Color.White
+        Dim ShareColor As Color = Color.White
+        If Link.StartsWith("videocodes<") Or Link.StartsWith("adultvideo<") Then ShareColor = Color.LightGray
+        LastLinkStarted = Link
+        If QTI Then
+            frmTVQT.ChannelNameLabel.Text = Chan.ChannelName
+            frmTVQT.ChannelDescriptionLabel.Text = Chan.ChannelDescription
+            frmTVQT.UrlLabel.Tag = Chan.LinkURL
+            frmTVQT.UrlLabel.ForeColor = UrlColor
+            frmTVQT.ShareTrackLabel.ForeColor = ShareColor
+            frmTVQT.ChatLabel.ForeColor = Color.White
+            frmTVQT.CommentTrackLabel.ForeColor = Color.White
+            frmTVQT.RateTrackLabel.ForeColor = Color.White
+            ' An audio-only entry shows its picture on the audio panel.
+            If Chan.ChannelAudioOnly = 1 Then frmTVQT.AudioPanel.ImageLocation = Chan.AudioPicture
+            frmTVQT.AudioPanel.Visible = (Chan.ChannelAudioOnly = 1)
+            frmTVQT.QTBox.FileName = Url
+        Else
+            frmTV.ChannelNameLabel.Text = Chan.ChannelName
+            frmTV.ChannelDescriptionLabel.Text = Chan.ChannelDescription
+            frmTV.UrlLabel.Tag = Chan.LinkURL
+            frmTV.UrlLabel.ForeColor = UrlColor
+            frmTV.ShareTrackLabel.ForeColor = ShareColor
+            frmTV.ChatLabel.ForeColor = Color.White
+            frmTV.CommentTrackLabel.ForeColor = Color.White
+            frmTV.RateTrackLabel.ForeColor = Color.White
+            frmTV.TvBox.URL = Url
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Ends start-up once the channel types are in or have failed: the start window goes, a newer
+    ''' version is offered, news not shown before is shown and the user's default video plays. e is
+    ''' the channel browser's load arguments; nothing here reads them.
+    ''' </summary>
+    Friend Sub FinalizeStartup(ByVal e As Object)
+        frmStart.Hide()
+
+        If LatestVersion.Length > 0 AndAlso New Version(LatestVersion) > My.Application.Info.Version Then
+            If MsgBox("A new version of " & TVName & " (" & LatestVersion & ") is available, do you want to install it now?", MsgBoxStyle.YesNo, TVName) = MsgBoxResult.Yes Then
+                ' frmDownloading fetches the updater into the updates folder and frmPerformUpdate
+                ' starts it; this copy then ends so that it can be replaced.
+                If Not IO.Directory.Exists(Application.StartupPath & "\updates") Then IO.Directory.CreateDirectory(Application.StartupPath & "\updates")
+                Dim Download As New frmDownloading
+                Download.Timer1.Start()
+                Download.ShowDialog()
+                If Not Download.DownloadFailed Then
+                    Dim Updater As New frmPerformUpdate
+                    Updater.ShowDialog()
+                    If Not Updater.Cancel Then End
+                    Updater.Dispose()
+                End If
+                Download.Dispose()
+            End If
+        End If
+
+        ' The number of the news last shown is kept, so each news is shown once.
+        If LatestNews > Val(GetSetting("Valnenia", "startup", "lastnews", "0")) Then
+            SaveSetting("Valnenia", "startup", "lastnews", CStr(LatestNews))
+            Dim News As New frmNews
+            News.WebBrowser1.Navigate("http://www.sample" & URLInsert & "site.example/appconnect/news_no_adult.php")
+            If QTI Then
+                News.TopMost = frmTVQT.TopMost
+            Else
+                News.TopMost = frmTV.TopMost
+            End If
+            News.ShowDialog()
+            News.Dispose()
+        End If
+
+        ' The default video plays once, as a Video entry. A bare id is addressed as the play
+        ' lists address their source "10".
+        If DefaultVideo.Length > 0 Then
+            Dim Chan As New tChannels
+            Chan.ChannelName = TVName
+            Chan.ChannelURL = DefaultVideo
+            If Not DefaultVideo.StartsWith("http") Then Chan.ChannelURL = "http://youtube.com/watch?v=" & DefaultVideo
+            PlayEntry(Chan, "video<url>" & Chan.ChannelURL)
+            DefaultVideo = ""
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the web service's chat page for the channel in the comment window, with the free
+    ''' account's id and password as the comment and rate pages get them.
+    ''' </summary>
+    Friend Sub StartChat(ByVal ChannelName As String)
+        Dim SVid As String = UrlEncode(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profileid", ""))
+        Dim SVpw As String = UrlEncode(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profilepassword", ""))
+        If SVid = Nothing Then SVid = ""
+        If SVpw = Nothing Then SVpw = ""
+        frmComment.Text = "Chat on " & ChannelName
+        frmComment.WebBrowser1.Navigate("http://www.stream" & URLInsert & "deck.example/mboxconnect/chat.asp?channel=" & UrlEncode(ChannelName) & "&id=" & SVid & "&p=" & SVpw)
+        frmComment.Show()
+        If QTI Then
+            frmComment.TopMost = frmTVQT.TopMost
+        Else
+            frmComment.TopMost = frmTV.TopMost
+        End If
     End Sub
 
 #End Region

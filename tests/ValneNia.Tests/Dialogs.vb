@@ -17,7 +17,7 @@ Public Class Dialogs
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.GetType.Name = "MessageBoxForm" Then
-                Seen.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)).Trim())
+                Seen.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
                 f.Close()
             End If

@@ -2,6 +2,7 @@ Public Class LoginTests
     <Fact>
     Public Sub SignInRefusesAMalformedAddressBeforeAnyRequest()
         Using boxes As New Dialogs, login As New frmLogin
+            login.Show()
             login.txtEmail.Text = "not-an-address"
             login.txtPassword.Text = "secret"
             login.btnSignIn.PerformClick()
