@@ -37,4 +37,25 @@ Module Routines
         End If
         Return 0
     End Function
+
+    ''' <summary>
+    ''' A window of this program whose title is lpWindowName, or 0. Windows of other programs (the
+    ''' browser frmStart looks for) cannot be seen here.
+    ''' </summary>
+    Friend Function FindWindow(ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+        For Each f As Form In Application.OpenForms
+            If f.Text = lpWindowName Then Return f.Handle.ToInt32
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Brings the window of this program with that handle to the front; a window of another
+    ''' process cannot be reached here and gets nothing.
+    ''' </summary>
+    Friend Function SetForegroundWindow(ByVal hWnd As Long) As Long
+        Dim target As Control = Control.FromHandle(New IntPtr(hWnd))
+        If target IsNot Nothing Then target.FindForm.Activate()
+        Return 0
+    End Function
 End Module

@@ -193,6 +193,36 @@ Partial Module TvModule
                 mySelectedIndices.Clear()
                 mySelectedIndices.Add(holdlong - 1)
             End If
+        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "video" Then
+            ' As in Button1_Click, the play list first. Before tile 0 it wraps to the last tile
+            ' whose Tag holds an entry, found by walking on while the next tile has one.
+            Dim itemz As Array
+            Dim last As Integer = 0
+            If frmCSWindow.SelectedPlayListItem > -1 Then
+                If frmCSWindow.SelectedPlayListItem > 0 Then
+                    frmCSWindow.SelectedPlayListItem -= 1
+                Else
+                    itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
+                    Do While itemz.Length > 0 AndAlso itemz(0).tag > -1
+                        last += 1
+                        itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
+                    Loop
+                    frmCSWindow.SelectedPlayListItem = last
+                End If
+                itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)
+                If itemz.Length > 0 Then frmCSWindow.PlayListPanel.ScrollControlIntoView(itemz(0))
+            ElseIf frmCSWindow.SelectedSearchListItem > -1 Then
+                If frmCSWindow.SelectedSearchListItem > 0 Then
+                    frmCSWindow.SelectedSearchListItem -= 1
+                Else
+                    itemz = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
+                    Do While itemz.Length > 0 AndAlso itemz(0).tag > -1
+                        last += 1
+                        itemz = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
+                    Loop
+                    frmCSWindow.SelectedSearchListItem = last
+                End If
+            End If
         ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "adultvideo" Then
             If frmCSWindow.AdultVideoView.Items.Count = 0 Then Return
 
@@ -204,6 +234,20 @@ Partial Module TvModule
             Else
                 Dim holdlong As Long
                 holdlong = frmCSWindow.AdultVideoView.SelectedIndices(0)
+                mySelectedIndices.Clear()
+                mySelectedIndices.Add(holdlong - 1)
+            End If
+        ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "featuredartists" Then
+            If frmCSWindow.FeaturedSongView.Items.Count = 0 Then Return
+
+            Dim mySelectedIndices As ListView.SelectedIndexCollection = New ListView.SelectedIndexCollection(frmCSWindow.FeaturedSongView)
+
+            If frmCSWindow.FeaturedSongView.SelectedIndices(0) = 0 Then
+                mySelectedIndices.Clear()
+                mySelectedIndices.Add(frmCSWindow.FeaturedSongView.Items.Count - 1)
+            Else
+                Dim holdlong As Long
+                holdlong = frmCSWindow.FeaturedSongView.SelectedIndices(0)
                 mySelectedIndices.Clear()
                 mySelectedIndices.Add(holdlong - 1)
             End If
@@ -562,10 +606,11 @@ Partial Module TvModule
             frmTVQT.ChatLabel.ForeColor = Color.White
             frmTVQT.CommentTrackLabel.ForeColor = Color.White
             frmTVQT.RateTrackLabel.ForeColor = Color.White
-            ' An audio-only entry shows its picture on the audio panel.
-            If Chan.ChannelAudioOnly = 1 Then frmTVQT.AudioPanel.ImageLocation = Chan.AudioPicture
-            frmTVQT.AudioPanel.Visible = (Chan.ChannelAudioOnly = 1)
             frmTVQT.QTBox.FileName = Url
+            ' The box is fitted into the area frmStart recorded and the audio panel fills the rest
+            ' of it; an audio-only entry shows its picture there.
+            AdjustQTBoxSize()
+            If Chan.ChannelAudioOnly = 1 Then frmTVQT.AudioPanel.ImageLocation = Chan.AudioPicture
         Else
             frmTV.ChannelNameLabel.Text = Chan.ChannelName
             frmTV.ChannelDescriptionLabel.Text = Chan.ChannelDescription

@@ -75,7 +75,7 @@ Partial Public Class frmCS
                         Vids(Vids.GetUpperBound(0)).Country = Mid(Vids(Vids.GetUpperBound(0)).Country, 1, 1) & LCase(Mid(Vids(Vids.GetUpperBound(0)).Country, 2))
                     ElseIf TempData = "0d" Then
                         Vids(Vids.GetUpperBound(0)).Town = Mid(line, 3, InStr(line, Chr(1)) - 3)
-                    ElseIf TempData = "oe" Then
+                    ElseIf TempData = "0e" Then
                         Vids(Vids.GetUpperBound(0)).Language = Mid(line, 3, InStr(line, Chr(1)) - 3)
                     End If
                     line = Mid(line, InStr(line, Chr(1)) + 1)
@@ -204,7 +204,7 @@ Partial Public Class frmCS
                         FeaturedSongs(FeaturedSongs.GetUpperBound(0)).Country = Mid(FeaturedSongs(FeaturedSongs.GetUpperBound(0)).Country, 1, 1) & LCase(Mid(FeaturedSongs(FeaturedSongs.GetUpperBound(0)).Country, 2))
                     ElseIf TempData = "0d" Then
                         FeaturedSongs(FeaturedSongs.GetUpperBound(0)).Town = Mid(line, 3, InStr(line, Chr(1)) - 3)
-                    ElseIf TempData = "oe" Then
+                    ElseIf TempData = "0e" Then
                         FeaturedSongs(FeaturedSongs.GetUpperBound(0)).Language = Mid(line, 3, InStr(line, Chr(1)) - 3)
                     End If
                     line = Mid(line, InStr(line, Chr(1)) + 1)

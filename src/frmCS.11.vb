@@ -90,7 +90,7 @@ Partial Public Class frmCS
             FeaturedArtistView.Items.Add("Check your connection and press Search")
         End If
 
-        If blockstartVid = 0 Then
+        If BlockStartFeaturedArtist = 0 Then
             PrevFeaturedArtistButton.Enabled = False
 
             If FeaturedArtistView.Items.Count < 100 Then
@@ -270,7 +270,7 @@ Partial Public Class frmCS
                 InetVideos0.Tag = "youtube"
                 Application.DoEvents()
 
-                InetVideos0.Execute("http://gdata.youtube.com/feeds/videos?vq=" + UrlEncode(Trim(CurrentVideoQuery)) + "&start-index=" + CStr(((BlockStartvideo - 1 + 1) * 9)) + "&max-results=9&alt=rss", "GET", "", "")
+                InetVideos0.Execute("http://gdata.youtube.com/feeds/videos?vq=" + UrlEncode(Trim(CurrentVideoQuery)) + "&start-index=" + CStr(((BlockStartvideo - 1) * 9 + 1)) + "&max-results=9&alt=rss", "GET", "", "")
             End If
 
 
@@ -315,7 +315,7 @@ Partial Public Class frmCS
             IsVideoBusy_MySpace = True
 
             If File.Exists(Application.StartupPath + "\temp\page_myspace_" + CStr(BlockStartvideo) + ".txt") Then
-                Me.ProcessVideos_MySpace(File.ReadAllText(Application.StartupPath + "\temp\page_myspace_" + CStr(BlockStartvideo) + ".txt"), 2)
+                Me.ProcessVideos_MySpace(File.ReadAllText(Application.StartupPath + "\temp\page_myspace_" + CStr(BlockStartvideo) + ".txt"), 3)
             Else
 
                 InetVideos3.Tag = "myspace"

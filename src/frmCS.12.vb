@@ -229,7 +229,7 @@ Partial Public Class frmCS
             Dim boolooper As Boolean
             ' Seeds Rnd from the timer, so repeated searches show different suggestions.
             Randomize()
-            Do While Looper < 6
+            Do While Looper < 6 AndAlso Looper <= UBound(FoundTags, 1) + 1
                 D2 = New LinkLabel
                 With D2
                     .Parent = VideoPage
@@ -279,7 +279,9 @@ Partial Public Class frmCS
         End If
 
 
-        If CurrentVideoSearchResultID > 0 Then
+        ' The tag walk above has moved CurrentVideoSearchResultID, so the first row tells whether
+        ' this page found anything.
+        If VideoSearchArray(WhatRow, 0).ChannelID > -1 Then
             isVideoBusy_Youtube = False
 
             ' If the feed carries no total, "99" is used, which shows 11 pages.
@@ -293,8 +295,8 @@ Partial Public Class frmCS
             Dim nr As Long = Replace(PagePosition, ",", "")
             MyCurrentVideoBlock.Text = BlockStartvideo
 
-            ' The count is clamped to 9..990, so the page count nr \ 9 stays between 1 and 110.
-            ' Example: 500 results give 500 \ 9 = 55 pages.
+            ' The count is clamped to 9..990, so the page count (nr + 8) \ 9 stays between 1 and 110.
+            ' Example: 500 results give 508 \ 9 = 56 pages, the last one partly filled.
             If nr > 990 Then
                 nr = 990
             End If
@@ -303,7 +305,7 @@ Partial Public Class frmCS
                 nr = 9
             End If
 
-            MyCurrentVideoBlockLabel.Text = "/ " & (nr \ 9)
+            MyCurrentVideoBlockLabel.Text = "/ " & ((nr + 8) \ 9)
 
             If BlockStartvideo = 1 Then
                 PrevVideoButton.Enabled = False
@@ -313,7 +315,7 @@ Partial Public Class frmCS
 
             ' BlockStartvideo is used as a one-based page number of nine results each, so Next is
             ' disabled on the last page.
-            If BlockStartvideo = nr \ 9 Then
+            If BlockStartvideo = (nr + 8) \ 9 Then
                 NextVideoButton.Enabled = False
             Else
                 NextVideoButton.Enabled = True
@@ -352,7 +354,7 @@ Partial Public Class frmCS
             FoundGroupTag = Mid(FoundGroupTag, 1, InStr(FoundGroupTag, "<") - 1)
             ' If the requested page starts beyond the reported total, the data is cleared. Then
             ' nothing is parsed and only the end marker is written.
-            If BlockStartvideo * 9 > Val(FoundGroupTag) Then
+            If (BlockStartvideo - 1) * 9 >= Val(FoundGroupTag) Then
                 WebData = ""
             End If
         End If
@@ -546,7 +548,8 @@ Partial Public Class frmCS
         ' tag.
         VideoTagSearch = True
         VideoSearchBox.Text = Sender.text
-        VideoSearchButton.PerformClick()
+        ' The search disposes the tag links, this one too, so it starts once its click is over.
+        BeginInvoke(New MethodInvoker(AddressOf VideoSearchButton.PerformClick))
 
     End Sub
 End Class

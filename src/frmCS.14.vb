@@ -272,7 +272,7 @@ Partial Public Class frmCS
     Private Sub NextVideoButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoCodeButton.MouseUp
         NextVideoCodeButton.ImageIndex = 0
     End Sub
-    Private Sub Label5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Label5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label5.MouseMove
 
         cBlnDragging = True
         If e.Button = System.Windows.Forms.MouseButtons.Left Then

@@ -88,8 +88,9 @@ Partial Public Class frmCS
 
     Private Sub MyPlayLists_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyPlayLists.SelectedIndexChanged
         ' Setting SelectedIndex and calling DoEvents below can raise this event again. The flag
-        ' makes those nested calls return at once.
-        If Not PlayListBusy Then
+        ' makes those nested calls return at once. Mono also raises it with no entry chosen while the
+        ' chosen one is removed; there is nothing to draw then.
+        If Not PlayListBusy AndAlso MyPlayLists.SelectedIndex > -1 Then
             PlayListBusy = True
             ' The selection is saved before the reload and redraw, and put back afterwards.
             NewPlayList = MyPlayLists.SelectedIndex

@@ -52,7 +52,7 @@ Partial Public Class frmCS
                         Try
                             ' A file that Image.FromFile cannot load falls back to the default
                             ' image instead of throwing.
-                            p(0).BackgroundImage = Image.FromFile(PlayListArray(X).ThumbNail)
+                            p(0).BackgroundImage = Image.FromFile(Path.GetFullPath(PlayListArray(X).ThumbNail))
                         Catch ex As Exception
                             p(0).BackgroundImage = DefaultImage.Image
                         End Try
@@ -135,7 +135,7 @@ Partial Public Class frmCS
 
                             ' update image
                             Try
-                                .BackgroundImage = Image.FromFile(PlayListArray(X).ThumbNail)
+                                .BackgroundImage = Image.FromFile(Path.GetFullPath(PlayListArray(X).ThumbNail))
                             Catch ex As Exception
                                 .BackgroundImage = DefaultImage.Image
                             End Try
@@ -292,10 +292,10 @@ Partial Public Class frmCS
             Try
 
                 ' set backgroundimage
-                p(0).BackgroundImage = Image.FromFile(RetrieveVideoPicture(VideoArray(X).ThumbNail, X))
+                p(0).BackgroundImage = Image.FromFile(Path.GetFullPath(RetrieveVideoPicture(VideoArray(X).ThumbNail, X)))
             Catch ex As Exception
                 ' If placeholder.jpg itself cannot be loaded, this exception leaves the method.
-                p(0).BackgroundImage = Image.FromFile(Application.StartupPath & "\placeholder.jpg")
+                p(0).BackgroundImage = Image.FromFile(Path.GetFullPath(Application.StartupPath & "\placeholder.jpg"))
             End Try
             p(0).Tag = X
             PlayItemToolTip.SetToolTip(p(0), VideoArray(X).ChannelName)
@@ -330,8 +330,8 @@ Partial Public Class frmCS
         TempFilename = My.Computer.FileSystem.GetTempFileName
         ' GetTempFileName creates an empty file in the system temp folder, and only its name is
         ' reused here. Mid is 1-based and LastIndexOf is 0-based, so +2 starts just after the last
-        ' backslash. "C:\T\tmpA1.tmp" gives "tmpA1.tmp".
-        TempFilename = Mid(TempFilename, CInt(TempFilename.LastIndexOf("\") + 2))
+        ' separator. "C:\T\tmpA1.tmp" gives "tmpA1.tmp".
+        TempFilename = Mid(TempFilename, CInt(TempFilename.LastIndexOf(Path.DirectorySeparatorChar) + 2))
         ' Keeps the part before the last dot, so "tmpA1.tmp" becomes "tmpA1".
         TempFilename = Mid(TempFilename, 1, TempFilename.LastIndexOf("."))
 

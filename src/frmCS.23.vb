@@ -168,20 +168,21 @@ Partial Public Class frmCS
                 ' the NOUSE variant also deletes the local video and its thumbnail.
                 If strPlayListChunck.Contains("VIDEO DELETE OK - ") Then
                     If strPlayListChunck.Contains("<VIDEO DELETE OK - NOUSE>") Then
-                        ' The Tag of PlayListItemMenu_Delete is used here as a PlayListArray
-                        ' index, and below as a tile number.
-                        If File.Exists(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl) Then
+                        ' The Tag of PlayListItemMenu_Delete is the tile number; that tile's own Tag
+                        ' is the PlayListArray index, which differs once videos were added or moved.
+                        Dim iDeleted As Integer = PlayListPanel.Controls.Find("PlayList_" & PlayListItemMenu_Delete.Tag, False)(0).Tag
+                        If File.Exists(PlayListArray(iDeleted).ChannelLocalUrl) Then
                             Try
-                                System.IO.File.Delete(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl)
+                                System.IO.File.Delete(PlayListArray(iDeleted).ChannelLocalUrl)
                             Catch ex As Exception
                             End Try
                         End If
 
                         ' Swaps the last three characters for "jpg", turning "...\abc.tmp" into
                         ' "...\abc.jpg".
-                        If File.Exists(Mid(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl, 1, Len(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl) - 3) & "jpg") Then
+                        If File.Exists(Mid(PlayListArray(iDeleted).ChannelLocalUrl, 1, Len(PlayListArray(iDeleted).ChannelLocalUrl) - 3) & "jpg") Then
                             Try
-                                System.IO.File.Delete(Mid(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl, 1, Len(PlayListArray(PlayListItemMenu_Delete.Tag).ChannelLocalUrl) - 3) & "jpg")
+                                System.IO.File.Delete(Mid(PlayListArray(iDeleted).ChannelLocalUrl, 1, Len(PlayListArray(iDeleted).ChannelLocalUrl) - 3) & "jpg")
                             Catch ex As Exception
                             End Try
                         End If
@@ -291,7 +292,7 @@ Partial Public Class frmCS
                     Dim aTargetCTL As Array = PlayListPanel.Controls.Find(DragTargetItem.name, False)
                     ' Image.FromFile keeps the thumbnail file open while the image is in use. That
                     ' can make the swallowed .jpg deletions above fail.
-                    aTargetCTL(0).backgroundimage = Image.FromFile(PlayListArray(iDragObjSource).ThumbNail)
+                    aTargetCTL(0).backgroundimage = Image.FromFile(Path.GetFullPath(PlayListArray(iDragObjSource).ThumbNail))
                     aTargetCTL(0).tag = iDragObjSource
 
 
@@ -441,7 +442,7 @@ Partial Public Class frmCS
                     ' The thumbnail is saved from the dragged tile's image, but only if no .jpg
                     ' for this video exists yet.
                     If File.Exists(Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & strVideoID & ".jpg") = False Then
-                        PictureBox1.Image.Save(Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & strVideoID & ".jpg")
+                        PictureBox1.Image.Save(Path.GetFullPath(Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & strVideoID & ".jpg"))
                     End If
 
                     aTargetCTL = PlayListPanel.Controls.Find("PlayListLabel_" & iDragTargetIndex, False)

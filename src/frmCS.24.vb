@@ -92,6 +92,7 @@ Partial Public Class frmCS
                             MyPlayLists.SelectedIndex = MyPlayLists.Items.Count - 1
                         End If
                         SelectedPlayListItem = 0 : SelectedSearchListItem = -1
+                        TabControl1.SelectedTab = VideoPage
                         StartChannel()
                     End If
             End Select

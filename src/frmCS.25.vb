@@ -135,9 +135,9 @@ Partial Public Class frmCS
             Case "psp-normal", "psp-widescreen"
                 name = Application.StartupPath & "\psp\" & name & ".mp4"
                 If UnitType = "psp-widescreen" Then
-                    parameter = " -acodec aac -ab 128kb -vcodec mpeg4 -b 1200kb -ar 24000 -mbd 2 -flags +4mv+trell -aic 2 -cmp 2 -subcmp 2 -s 368x192 -r 30000/1001 -title """ & title & """ -f psp "
+                    parameter = " -acodec aac -ab 128k -vcodec mpeg4 -b 1200k -ar 24000 -mbd 2 -flags +mv4+aic -trellis 1 -cmp 2 -subcmp 2 -s 368x192 -r 30000/1001 -metadata title=""" & title & """ -f psp "
                 Else
-                    parameter = " -acodec aac -ab 128kb -vcodec mpeg4 -b 1200kb -ar 24000 -mbd 2 -flags +4mv+trell -aic 2 -cmp 2 -subcmp 2 -s 320x240 -r 30000/1001 -title """ & title & """ -f psp "
+                    parameter = " -acodec aac -ab 128k -vcodec mpeg4 -b 1200k -ar 24000 -mbd 2 -flags +mv4+aic -trellis 1 -cmp 2 -subcmp 2 -s 320x240 -r 30000/1001 -metadata title=""" & title & """ -f psp "
                 End If
 
                 If Not IO.Directory.Exists(Application.StartupPath & "\psp") Then
@@ -183,11 +183,11 @@ Partial Public Class frmCS
                 End If
                 PictureBox1.Image = myPlayList(0).backgroundimage
                 ' The thumbnail shares the video's base name with a THM extension, so M4V00001.MP4
-                ' gets M4V00001.THM.
-                PictureBox1.Image.Save(Mid(name, 1, Len(name) - 3) & "THM", Imaging.ImageFormat.Jpeg)
+                ' gets M4V00001.THM. Image.Save gets the path with this system's separators.
+                PictureBox1.Image.Save((Mid(name, 1, Len(name) - 3) & "THM").Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
             Case "mp3"
                 name = Application.StartupPath & "\mp3\" & name & ".mp3"
-                parameter = " -title """ & title & """ "
+                parameter = " -metadata title=""" & title & """ "
                 If Not IO.Directory.Exists(Application.StartupPath & "\mp3") Then
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\mp3")

@@ -258,6 +258,9 @@ Partial Public Class frmCS
         SelectedSearchListItemBorder.Top = sender.Top - 2
         SelectedSearchListItemBorder.Visible = True
         SelectedSearchListItemBorder.SendToBack()
+        ' Mono can leave the frame above the tile, where it would take the second click of a
+        ' double-click; the tile is raised over it.
+        sender.BringToFront()
 
         SelectedPlayListItemBorder.Hide()
     End Sub
@@ -292,6 +295,14 @@ Partial Public Class frmCS
         If e.Button = System.Windows.Forms.MouseButtons.None AndAlso WhatSearchDragSource Is sender Then
             WhatSearchDragSource = Nothing
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps each Content Spread slider under the key frmCS_Load restores it from.
+    ''' </summary>
+    Private Sub Content_Spread_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Content_Spread_YouTube.ValueChanged, _
+        Content_Spread_Google.ValueChanged, Content_Spread_MetaCafe.ValueChanged, Content_Spread_MySpace.ValueChanged, Content_Spread_Others.ValueChanged
+        SaveSetting("Valnenia", "content", LCase(Mid(sender.Name, 16)), CStr(sender.Value))
     End Sub
 
 End Class

@@ -71,7 +71,7 @@ Partial Public Class frmCS
             DirectoryList = Directory.GetFiles((Application.StartupPath & "\users\" & CurrentUser.DBID), "*.plt")
 
             For Each item As String In DirectoryList
-                playListFile = item
+                playListFile = Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & Path.GetFileName(item)
                 content = File.ReadAllText(playListFile)
                 content1 = content
                 content = Mid(content, InStr(content, "<LISTNAME>") + 10, InStr(content, "</LISTNAME>") - InStr(content, "<LISTNAME>") - 10)
@@ -108,6 +108,10 @@ Partial Public Class frmCS
         SearchList_6.BackgroundImageLayout = ImageLayout.Zoom
         SearchList_7.BackgroundImageLayout = ImageLayout.Zoom
         SearchList_8.BackgroundImageLayout = ImageLayout.Zoom
+
+        ' Start-up selects the first featured artist and reads it back to load its songs before the
+        ' Featured page is shown; Mono's ListView lists its selection only once it has a handle.
+        Dim FeaturedArtistHandle As IntPtr = FeaturedArtistView.Handle
 
         LoadTimer.Enabled = True
     End Sub

@@ -78,7 +78,7 @@ Partial Public Class frmCS
                         Channels(Channels.GetUpperBound(0)).Country = Mid(Channels(Channels.GetUpperBound(0)).Country, 1, 1) & LCase(Mid(Channels(Channels.GetUpperBound(0)).Country, 2))
                     ElseIf Type = "0d" Then
                         Channels(Channels.GetUpperBound(0)).Town = Mid(RetVal, 3, InStr(RetVal, Chr(1)) - 3)
-                    ElseIf Type = "oe" Then
+                    ElseIf Type = "0e" Then
                         Channels(Channels.GetUpperBound(0)).Language = Mid(RetVal, 3, InStr(RetVal, Chr(1)) - 3)
                     End If
                     RetVal = Mid(RetVal, InStr(RetVal, Chr(1)) + 1)
@@ -163,7 +163,7 @@ Partial Public Class frmCS
 
     End Sub
 
-    Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
         cBlnDragging = True
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim lngResult As Long

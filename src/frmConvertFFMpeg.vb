@@ -47,7 +47,7 @@ Public Class frmConvertFFMpeg
         frm.StartTimer.Start()
         frm.Text = SaveFileDialog1.Title
         frm.Show()
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub frmConvertFFMpeg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -50,7 +50,9 @@ Public Class frmDownloading
             MessageBox.Show( _
                 "Download Not Complete: " + e.Error.Message)
         End If
-        Hide()
+        ' Close, not Hide, ends the dialog: under Mono a dialog ended by Hide leaves the other
+        ' windows disabled.
+        Close()
     End Sub
 
     Private Sub webClient_DownloadProgressChanged(ByVal sender As Object, _

@@ -59,9 +59,10 @@ Public Class frmExportFFMpeg
         End If
         MyProcess = New System.Diagnostics.Process
         MyProcess.StartInfo.FileName = Application.StartupPath & "\ffmpeg.exe"
-        ' OutPutParam needs a leading and trailing space, e.g. " -b 500k " gives -i "a.avi" -b
-        ' 500k "b.mp4".
-        MyProcess.StartInfo.Arguments = "-i """ & Inputfile & """" & OutPutParam & """" & OutPutFile & """"
+        ' OutPutParam needs a leading and trailing space, e.g. " -b 500k " gives -y -i "a.avi" -b
+        ' 500k "b.mp4". -y lets ffmpeg replace the "empty" placeholder that claimed the output name,
+        ' and ffmpeg gets the output path with this system's separators.
+        MyProcess.StartInfo.Arguments = "-y -i """ & Inputfile & """" & OutPutParam & """" & OutPutFile.Replace("\", IO.Path.DirectorySeparatorChar) & """"
         MyProcess.StartInfo.RedirectStandardError = True
         MyProcess.StartInfo.RedirectStandardInput = True
         MyProcess.StartInfo.RedirectStandardOutput = True

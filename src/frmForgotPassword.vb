@@ -1,7 +1,7 @@
 Imports VB = Microsoft.VisualBasic
 ''' <summary>
 ''' Stays True unless the server reply confirms the resend, so a cancelled, failed or unrecognised
-''' request all read as cancelled after Hide.
+''' request all read as cancelled after Close.
 ''' </summary>
 Public Class frmForgotPassword
     Friend Cancel As Boolean = True
@@ -49,16 +49,16 @@ Public Class frmForgotPassword
                 If ServerResponse.Contains("Your password was sent") Then
                     MsgBox("Your password has been resent. Please check your inbox")
                     Cancel = False
-                    Me.Hide()
+                    Me.Close()
                 Else
                     MsgBox("Invalid Username")
-                    Me.Hide()
+                    Me.Close()
                 End If
         End Select
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
 End Class

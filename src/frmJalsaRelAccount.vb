@@ -261,57 +261,57 @@ Public Class frmJalsaRelAccount
         End If
 
 
-        SaveSetting("Valnenia", "JalsaRelProfile", "profileid", JalsaRelID.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilepassword", JalsaRelPassword.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilefirstname", ProfileFirstName.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilelastname", ProfileLastName.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profileemail", ProfileEmail.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilecity", ProfileCity.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profileid", JalsaRelID.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilepassword", JalsaRelPassword.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilefirstname", ProfileFirstName.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilelastname", ProfileLastName.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profileemail", ProfileEmail.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilecity", ProfileCity.Text)
         If ProfileCountry.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilecountry", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilecountry", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilecountry", CStr(GetItemData(ProfileCountry, ProfileCountry.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilecountry", CStr(GetItemData(ProfileCountry, ProfileCountry.SelectedIndex)))
         End If
         If ProfileGender.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilegender", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilegender", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilegender", CStr(GetItemData(ProfileGender, ProfileGender.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilegender", CStr(GetItemData(ProfileGender, ProfileGender.SelectedIndex)))
         End If
         If ProfileBirthDay.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthday", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthday", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthday", CStr(GetItemData(ProfileBirthDay, ProfileBirthDay.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthday", CStr(GetItemData(ProfileBirthDay, ProfileBirthDay.SelectedIndex)))
         End If
         If ProfileBirthMonth.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthmonth", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthmonth", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthmonth", CStr(GetItemData(ProfileBirthMonth, ProfileBirthMonth.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthmonth", CStr(GetItemData(ProfileBirthMonth, ProfileBirthMonth.SelectedIndex)))
         End If
         If ProfileBirthYear.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthyear", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthyear", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilebirthyear", CStr(GetItemData(ProfileBirthYear, ProfileBirthYear.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilebirthyear", CStr(GetItemData(ProfileBirthYear, ProfileBirthYear.SelectedIndex)))
         End If
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilestate", ProfileState.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilestate", ProfileState.Text)
         If ProfileLanguage.SelectedIndex = -1 Then
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilelanguage", "0")
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilelanguage", "0")
         Else
-            SaveSetting("Valnenia", "JalsaRelProfile", "profilelanguage", CStr(GetItemData(ProfileLanguage, ProfileLanguage.SelectedIndex)))
+            SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilelanguage", CStr(GetItemData(ProfileLanguage, ProfileLanguage.SelectedIndex)))
         End If
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilehomephone", ProfileHomePhone.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profileofficephone", ProfileOfficePhone.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profilemobilephone", ProfileMobilePhone.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profileaboutme", ProfileAboutME.Text)
-        SaveSetting("Valnenia", "JalsaRelProfile", "profiledisplay", CStr(ProfileDisplay.CheckState))
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilehomephone", ProfileHomePhone.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profileofficephone", ProfileOfficePhone.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profilemobilephone", ProfileMobilePhone.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profileaboutme", ProfileAboutME.Text)
+        SaveSetting("JalsaRelVOIP", "JalsaRelProfile", "profiledisplay", CStr(ProfileDisplay.CheckState))
 
         Cancel = False
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
 
     End Sub
     Public Function UpdateDirectory(ByVal OceanID As String, ByVal OceanP As String, ByVal oceanIP As String) As String

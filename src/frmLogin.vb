@@ -45,9 +45,9 @@ Public Class frmLogin
             MsgBox("Enter a valid email address")
         Else
             Cancel = False
-            ' Hiding rather than closing ends ShowDialog without disposing, so the caller can
+            ' Closing a form shown with ShowDialog ends it without disposing, so the caller can
             ' still read the entered email and password.
-            Me.Hide()
+            Me.Close()
         End If
     End Sub
     Private Sub txtUserName_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEmail.KeyUp

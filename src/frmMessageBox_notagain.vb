@@ -9,10 +9,10 @@ Public Class frmMessageBox_notagain
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Cancel = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -9,8 +9,9 @@ Public Class frmPerformUpdate
         Try
             'Perform Update
             Shell(Application.StartupPath + "\updates\upd_mbox.exe", AppWinStyle.NormalFocus, False)
-            'If the application opened properly, hide this form
-            Me.Hide()
+            'If the application opened properly, close this form (as below, Close and not Hide,
+            'which under Mono leaves the other windows disabled)
+            Me.Close()
         Catch ex As Exception
             'If something went wrong, warn the user, however, if it keeps having trouble after ten tries, just give up
             If RetryCounter > 10 Then
@@ -19,7 +20,7 @@ Public Class frmPerformUpdate
                 MsgBox("Could not perform update this time, ValneNia will try to update again on next startup")
                 ' Lets the caller see the updater never started.
                 Cancel = True
-                Me.Hide()
+                Me.Close()
                 Exit Sub
             End If
             RetryCounter += 1

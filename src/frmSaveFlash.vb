@@ -352,6 +352,8 @@ Public Class frmSaveFlash
                     End If
 
                     If Me.Opacity = 0 Then
+                        ' This form was never shown, so Close raises no FormClosing to free the slot.
+                        If InitDownload = 1 Then InitDownload = 0
                         Me.Close()
                     Else
                         Me.Hide()
@@ -406,7 +408,7 @@ Public Class frmSaveFlash
         If IO.Directory.Exists(Application.StartupPath + "\cache") = False Then
             IO.Directory.CreateDirectory(Application.StartupPath + "\cache")
         End If
-        xDL = Mid(xDL, xDL.LastIndexOf("\") + 1)
+        xDL = Mid(xDL, xDL.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         DownloadedFileName = Application.StartupPath + "\cache" + xDL
         BackgroundWorker1.RunWorkerAsync()
         Do While BackgroundWorker1.IsBusy

@@ -4,8 +4,6 @@ Public Class frmStart
 
     Private Declare Function InternetGetCookie Lib "wininet.dll" Alias "InternetGetCookieA" (ByVal lpszUrlName As String, ByVal lpszCookieName As String, ByVal lpszCookieData As String, ByRef lpdwSize As Integer) As Boolean
     Private Declare Function InternetSetCookie Lib "wininet.dll" Alias "InternetSetCookieA" (ByVal lpszUrlName As String, ByVal lpszCookieName As String, ByVal lpszCookieData As String) As Boolean
-    Private Declare Function SetForegroundWindow& Lib "User32" (ByVal hwnd As Long) ' minimiertes Programm raus holen
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
     Private Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
 
@@ -67,7 +65,7 @@ Public Class frmStart
         If My.Application.CommandLineArgs.Count > 0 Then 'check if we have to play a playlist
             PlayListToStart = My.Application.CommandLineArgs.Item(0) ' play the playlist item in the listview containing the name of the playlist
             If PlayListToStart.Contains("/valnenia:") Then
-                PlayListToStart = Mid(PlayListToStart, PlayListToStart.IndexOf("/valnenia:") + 12)
+                PlayListToStart = Mid(PlayListToStart, PlayListToStart.IndexOf("/valnenia:") + 11)
                 Dim hwnd2 As Integer
 
                 ' we have to find the webbrowser window, so we send it a windows event to close and waiting for the window to open. We then
@@ -318,7 +316,7 @@ Public Class frmStart
 
     Private Function IsInsideFolder(ByVal baseFolder As String, ByVal path As String) As Boolean
         Try
-            Dim root As String = System.IO.Path.GetFullPath(baseFolder).TrimEnd("\"c) & "\"
+            Dim root As String = System.IO.Path.GetFullPath(baseFolder).TrimEnd(System.IO.Path.DirectorySeparatorChar) & System.IO.Path.DirectorySeparatorChar
             Dim full As String = System.IO.Path.GetFullPath(path)
             Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

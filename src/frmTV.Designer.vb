@@ -90,6 +90,7 @@ Partial Class frmTV
         Me.UrlLabel.Size = New System.Drawing.Size(32, 15)
         Me.UrlLabel.TabIndex = 3
         Me.UrlLabel.Text = "Web"
+        Me.UrlLabel.UseCompatibleTextRendering = True
         '
         'ShareTrackLabel
         '
@@ -102,6 +103,7 @@ Partial Class frmTV
         Me.ShareTrackLabel.Size = New System.Drawing.Size(37, 15)
         Me.ShareTrackLabel.TabIndex = 4
         Me.ShareTrackLabel.Text = "Share"
+        Me.ShareTrackLabel.UseCompatibleTextRendering = True
         '
         'ChatLabel
         '
@@ -114,6 +116,7 @@ Partial Class frmTV
         Me.ChatLabel.Size = New System.Drawing.Size(31, 15)
         Me.ChatLabel.TabIndex = 5
         Me.ChatLabel.Text = "Chat"
+        Me.ChatLabel.UseCompatibleTextRendering = True
         '
         'CommentTrackLabel
         '
@@ -126,6 +129,7 @@ Partial Class frmTV
         Me.CommentTrackLabel.Size = New System.Drawing.Size(53, 15)
         Me.CommentTrackLabel.TabIndex = 6
         Me.CommentTrackLabel.Text = "Comment"
+        Me.CommentTrackLabel.UseCompatibleTextRendering = True
         '
         'RateTrackLabel
         '
@@ -138,6 +142,7 @@ Partial Class frmTV
         Me.RateTrackLabel.Size = New System.Drawing.Size(32, 15)
         Me.RateTrackLabel.TabIndex = 7
         Me.RateTrackLabel.Text = "Rate"
+        Me.RateTrackLabel.UseCompatibleTextRendering = True
         '
         'LabelPurchase
         '

@@ -13,17 +13,22 @@ Public Class frmTV
 
     ''' <summary>
     ''' WM_USER + 1 comes from a second copy of the program, which first stored the play list to
-    ''' start under Valnenia/startup/playlisttostart.
+    ''' start under Valnenia/startup/playlisttostart. Under Mono the same number is the toolkit's
+    ''' own mouse-enter message, sent each time the pointer enters the window, and no other process
+    ''' can reach this window there; so there it is left to the toolkit.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.Msg = WM_USER + 1 Then
+        If m.Msg = WM_USER + 1 AndAlso Type.GetType("Mono.Runtime") Is Nothing Then
             frmCSWindow.LoadSharedPlayList(GetSetting("Valnenia", "startup", "playlisttostart", ""))
         End If
         MyBase.WndProc(m)
     End Sub
 
-    ' This is the main window after frmStart, so closing it ends the program.
+    ' This is the main window after frmStart, so closing it ends the program. The channel
+    ' browser's place is kept first; StartTimer_Tick opens it there on the next start.
     Private Sub frmTV_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        SaveSetting("Valnenia", "frmcs", "x", CStr(frmCSWindow.Left))
+        SaveSetting("Valnenia", "frmcs", "y", CStr(frmCSWindow.Top))
         End
     End Sub
 

@@ -114,6 +114,7 @@ Partial Class frmTVQT
         Me.UrlLabel.Size = New System.Drawing.Size(32, 15)
         Me.UrlLabel.TabIndex = 3
         Me.UrlLabel.Text = "Web"
+        Me.UrlLabel.UseCompatibleTextRendering = True
         '
         'ShareTrackLabel
         '
@@ -126,6 +127,7 @@ Partial Class frmTVQT
         Me.ShareTrackLabel.Size = New System.Drawing.Size(37, 15)
         Me.ShareTrackLabel.TabIndex = 4
         Me.ShareTrackLabel.Text = "Share"
+        Me.ShareTrackLabel.UseCompatibleTextRendering = True
         '
         'ChatLabel
         '
@@ -138,6 +140,7 @@ Partial Class frmTVQT
         Me.ChatLabel.Size = New System.Drawing.Size(31, 15)
         Me.ChatLabel.TabIndex = 5
         Me.ChatLabel.Text = "Chat"
+        Me.ChatLabel.UseCompatibleTextRendering = True
         '
         'CommentTrackLabel
         '
@@ -150,6 +153,7 @@ Partial Class frmTVQT
         Me.CommentTrackLabel.Size = New System.Drawing.Size(53, 15)
         Me.CommentTrackLabel.TabIndex = 6
         Me.CommentTrackLabel.Text = "Comment"
+        Me.CommentTrackLabel.UseCompatibleTextRendering = True
         '
         'RateTrackLabel
         '
@@ -162,6 +166,7 @@ Partial Class frmTVQT
         Me.RateTrackLabel.Size = New System.Drawing.Size(32, 15)
         Me.RateTrackLabel.TabIndex = 7
         Me.RateTrackLabel.Text = "Rate"
+        Me.RateTrackLabel.UseCompatibleTextRendering = True
         '
         'LabelPurchase
         '

@@ -274,7 +274,16 @@ Partial Public Class frmCS
         SubscribePodCastButton.ImageIndex = 0
     End Sub
     Private Sub NextFeaturedArtistButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextFeaturedArtistButton.Click
+        FirstSearch = False
+        BlockStartFeaturedArtist += 100
+        LoadFeaturedArtists("")
+    End Sub
 
+    Private Sub PrevFeaturedArtistButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevFeaturedArtistButton.Click
+        FirstSearch = False
+        BlockStartFeaturedArtist -= 100
+        If BlockStartFeaturedArtist < 0 Then BlockStartFeaturedArtist = 0
+        LoadFeaturedArtists("")
     End Sub
 
     Private Sub SubscribePodCastButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubscribePodCastButton.Click

@@ -113,7 +113,7 @@ Public Class frmsignup
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Cursor = Cursors.WaitCursor
+        Me.Close()
     End Sub
 
     Private Sub InetCheckUser_StateChanged(ByVal sender As System.Object, ByVal e As AxInetCtlsObjects.DInetEvents_StateChangedEvent) Handles InetCheckUser.StateChanged
@@ -131,7 +131,7 @@ Public Class frmsignup
                 HideWaitWindow()
                 If BufferHolder.Contains("<OK>") Then
                     MsgBox("Account has been created succesfully")
-                    Me.Cancel = False : Me.Hide()
+                    Me.Cancel = False : Me.Close()
                 ElseIf BufferHolder.Contains("<INUSE>") Then
                     MsgBox("This UserName is already in use")
                 ElseIf BufferHolder.Contains("<INVALIDEMAIL>") Then

@@ -55,6 +55,10 @@ Namespace AxInetCtlsObjects
             End Get
         End Property
 
+        Public Sub New()
+            Visible = False
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
@@ -112,10 +116,13 @@ Namespace AxInetCtlsObjects
             Return System.Text.Encoding.GetEncoding(28591).GetString(data)
         End Function
 
+        ''' <summary>Drops the running request; StateChanged then reports 10 (disconnected).</summary>
         Public Sub Cancel()
+            If Not Busy Then Return
             Busy = False
             Dim pending As HttpWebRequest = Request
             If pending IsNot Nothing Then pending.Abort()
+            RaiseEvent StateChanged(Me, New DInetEvents_StateChangedEvent(InetCtlsObjects.StateConstants.icDisconnected))
         End Sub
 
         Private Function Fetch(ByVal target As String, ByVal method As String, ByVal body As String, ByVal headers As String) As Byte()

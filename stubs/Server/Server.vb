@@ -2,7 +2,7 @@
 ' favourites, profiles, comments, updates) and for the four video sites it searches, none of which
 ' can be reached here. A small HTTP server on 127.0.0.1 that the program reaches through the proxy
 ' setting in its .config, so requests arrive as absolute-URL request lines. Accounts, playlists,
-' favourites, profiles, comments, ratings, bad-link reports and mail sent are kept in memory and
+' favourites, profiles, comments, ratings, chat, bad-link reports and mail sent are kept in memory and
 ' saved to state/state.txt; stations, artists, songs and videos come from data.txt, media from media/.
 Imports System.IO
 Imports System.Net
@@ -46,6 +46,8 @@ Module Server
             Save()
         End If
         Dim listener As New TcpListener(IPAddress.Loopback, port)
+        ' A server started again at once finds the port's closed connections still waiting out.
+        listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         listener.Start()
         Console.WriteLine("StubServer listening on 127.0.0.1:" & port & " (data " & Home & ")")
         Do
@@ -168,7 +170,7 @@ Module Server
             Case "www.streamhub.example/svcconnect/videocodeguide_song.php" : Return Text(Songs(q))
             Case "www.streamsite.example/connect/videocoderecord.php"
                 Return MediaFile(DRows("song").Where(Function(sg) sg(1) = Arg(q, "id")).Select(Function(sg) sg(5)).FirstOrDefault())
-            Case "www.mediahub.example/mediaconnect/createplaylist.php", "www.mediahub.example/mediaconnect/deleteplaylist.php",
+            Case "www.mediahub.example/mediaconnect/newplaylist.php", "www.mediahub.example/mediaconnect/deleteplaylist.php",
                  "www.mediahub.example/mediaconnect/addvideotoplaylist.php", "www.mediahub.example/mediaconnect/movevideoinplaylist.php",
                  "www.mediahub.example/mediaconnect/deletevideofromplaylist.php", "www.mediahub.example/mediaconnect/shareplaylist.php",
                  "www.videohub.example/appconnect/renameplaylist.php"
@@ -179,6 +181,7 @@ Module Server
                 Return Text("<OK>")
             Case "www.streamdeck.example/mboxconnect/comment.asp", "www.mediaportal.example/connect/comment.asp" : Return Text(Remarks("comment", q))
             Case "www.streamdeck.example/mboxconnect/rate.asp", "www.mediaportal.example/connect/rate.asp" : Return Text(Remarks("rating", q))
+            Case "www.streamdeck.example/mboxconnect/chat.asp" : Return Text(Chat(q))
             Case "www.streamdeck.example/content/help.php"
                 Return Text(Page("Help", String.Concat(DRows("help").Select(Function(h) "<p>" & Esc(h(1)) & "</p>"))))
             Case "www.samplesite.example/appconnect/news_no_adult.php"
@@ -414,6 +417,16 @@ Module Server
         Return Page(If(kind = "comment", "Comments", "Ratings"), inner & If(key = "", "<p>Sign in with a free profile to add yours.</p>", form))
     End Function
 
+    ' The chat page of a channel: what was said there and, for a free profile, a form to say more.
+    Private Function Chat(ByVal q As Dictionary(Of String, String)) As String
+        Dim key As String = UserKey(q), channel As String = Clean(Arg(q, "channel"))
+        If key <> "" AndAlso Arg(q, "message") <> "" Then Add("chat", channel, key, Arg(q, "message"))
+        Dim inner As String = String.Concat(Rows("chat").Where(Function(r) r(1) = channel).Select(Function(r) "<p><b>" & Esc(r(2)) & "</b>: " & Esc(r(3)) & "</p>"))
+        Dim form As String = "<form method=""get""><input type=""hidden"" name=""channel"" value=""" & Esc(channel) & """><input type=""hidden"" name=""id"" value=""" & Esc(Arg(q, "id")) &
+            """><input type=""hidden"" name=""p"" value=""" & Esc(Arg(q, "p")) & """><input name=""message""><input type=""submit""></form>"
+        Return Page("Chat on " & channel, inner & If(key = "", "<p>Sign in with a free profile to chat.</p>", form))
+    End Function
+
     ' ---------------------------------------------------------------- videos
 
     Private Function Video(ByVal site As String, ByVal id As String) As String()
@@ -501,8 +514,9 @@ Module Server
     End Function
 
     ' The watch page of a video, holding the media address in the form its site's page has it.
+    ' A video the site does not have gets a page without a player, as the sites answer removed videos.
     Private Function VideoPage(ByVal v As String()) As Reply
-        If v Is Nothing Then Return NotFound()
+        If v Is Nothing Then Return Text(Page("Video not available", "<p>This video is no longer available.</p>"))
         Dim player As String = ""
         Select Case v(1)
             Case "youtube" : player = "<script type=""text/javascript"">var fullscreenUrl = '/watch_fullscreen?video_id=" & v(2) & "&l=30&fs=1';</script>"
@@ -541,11 +555,9 @@ Module Server
         Return sb.Append("</PLAYLIST>").ToString()
     End Function
 
-    ' The video named by videoid, or by itemurl (a full address, or a site id with itemurlsrc 10 to 13).
+    ' The video whose address (a search result's ChannelURL) is the url param.
     Private Function FindVideo(ByVal q As Dictionary(Of String, String)) As String()
-        Dim url As String = If(Arg(q, "itemurl") <> "", Arg(q, "itemurl"), Arg(q, "url"))
-        Return Data.FirstOrDefault(Function(v) v(0) = "video" AndAlso (v(2) = Arg(q, "videoid") OrElse VideoUrl(v) = url OrElse
-            (SiteRef(v) = url AndAlso Arg(q, "itemurlsrc") = CStr(10 + SiteIndex(v)))))
+        Return Data.FirstOrDefault(Function(v) v(0) = "video" AndAlso VideoUrl(v) = Arg(q, "url"))
     End Function
 
     Private Function InUse(ByVal owner As String, ByVal vid As String) As Boolean
@@ -555,7 +567,7 @@ Module Server
     Private Function PlayList(ByVal action As String, ByVal q As Dictionary(Of String, String)) As String
         Dim a As String() = Auth(q)
         If a Is Nothing Then Return "<INVALID USER>"
-        If action = "createplaylist" Then Return ListXml(Add("playlist", NextId(), a(1), Arg(q, "playlist"), "0", ""), "0")
+        If action = "newplaylist" Then Return ListXml(Add("playlist", NextId(), a(1), Arg(q, "playlist"), "0", ""), "0")
         Dim listId As String = If(action = "renameplaylist", Arg(q, "pid"), Arg(q, "playlistid"))
         Dim pl As String() = Rows("playlist").FirstOrDefault(Function(r) r(1) = listId AndAlso r(2) = a(1))
         If pl Is Nothing Then Return "<NO PLAYLIST>"
@@ -588,13 +600,13 @@ Module Server
                 If v Is Nothing Then Return "<NO VIDEO>"
                 If list.Count >= MaxVideos Then Return "<EXCEEDED VIDEO COUNT>"
                 item = {NextId(), v(2)}
-                list.Insert(Math.Min(list.Count, Math.Max(0, Num(q, "listorder", list.Count + 1) - 1)), item)
+                list.Insert(Math.Min(list.Count, Math.Max(0, Num(q, "position", list.Count))), item)
                 SetItems(pl, list)
                 reply = "<VIDEO ADD OK><VIDEOID>" & v(2) & "</VIDEOID><ITEMID>" & item(0) & "</ITEMID>" & ListXml(pl, pl(4))
             Case "movevideoinplaylist"
                 If item Is Nothing Then Return "<NO ITEM>"
                 list.Remove(item)
-                list.Insert(Math.Min(list.Count, Math.Max(0, Num(q, "listorder", list.Count + 1) - 1)), item)
+                list.Insert(Math.Min(list.Count, Math.Max(0, Num(q, "position", list.Count))), item)
                 SetItems(pl, list)
                 reply = "<VIDEO CHANGED OK>" & ListXml(pl, pl(4))
         End Select

@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Answers the message boxes that the program shows while a test drives it: each box's text is
 ''' recorded and the box is closed with the given answer.

@@ -11,7 +11,10 @@ Public Class StubServer
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & Port)
         If Listening() Then Return
         Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Server/bin/Debug/net48/StubServer.exe"))
-        Started = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & Port) With {.UseShellExecute = False})
+        ' Its output is drained here, so that the server holds no pipe of the test run open.
+        Started = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & Port) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Started.BeginOutputReadLine()
+        Started.BeginErrorReadLine()
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Started.HasExited Then Started.Kill()
         Dialogs.WaitFor(AddressOf Listening)
     End Sub
