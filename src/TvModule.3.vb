@@ -17,6 +17,10 @@ Module TvModule
         If GetSetting("valnenia", "profile", "rememberuid", "0") = "1" Then
             frmLogin.txtEmail.Text = DecryptStuff(GetSetting("valnenia", "profile", "lastprofileemail", ""))
             frmLogin.txtPassword.Text = DecryptStuff(GetSetting("valnenia", "profile", "lastprofilepassword", ""))
+        Else
+            ' Ok checks the disabled boxes as sign-in does, so they show the signed-in user.
+            frmLogin.txtEmail.Text = CurrentUser.UserEmail
+            frmLogin.txtPassword.Text = CurrentUser.UserPwd
         End If
         ' The saved "0"/"1" strings convert to CheckState values. The remember check above only
         ' matches "1".

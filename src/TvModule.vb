@@ -571,11 +571,16 @@ Partial Module TvModule
         End Select
 
         ' LastLinkStarted is "type<url>address". The readers take the id after the first or the
-        ' last "=", so radio and TV addresses end before their "&login=...&p=..." part. Podcasts
-        ' carry "</url><id>podcast id</id>" as well, as frmCS's podcast comments do.
+        ' last "=", so radio and TV addresses end before their "&login=...&p=..." part, and a
+        ' metacafe or myspace video is handed on as an address whose only "=" comes before its id.
+        ' Podcasts carry "</url><id>podcast id</id>" as well, as frmCS's podcast comments do.
         Select Case LinkType
             Case "favradio", "favtv", "radio", "tv"
                 Address = Mid(Chan.ChannelURL, 1, InStr(Chan.ChannelURL & "&", "&") - 1)
+            Case "video"
+                Address = Chan.ChannelURL
+                If Address.Contains("metacafe.com/watch/") Then Address = "http://www.metacafe.com/watch/?id=" & Split(Mid(Address, InStr(Address, "/watch/") + 7), "/")(0)
+                If Address.Contains("vidsearch.myspace") Then Address = "http://vidsearch.myspace.com/index.cfm?videoid=" & Mid(Address, InStrRev(Address, "=") + 1)
             Case "podcasts"
                 Address = Chan.ChannelURL & "</url><id>" & frmCSWindow.PodCastArray(CInt(frmCSWindow.PodCastView.SelectedItems(0).Tag)).ChannelID & "</id>"
             Case Else

@@ -385,7 +385,7 @@ Partial Public Class frmCS
         LoadingLabel.Show()
         LoadingPicture.Show()
 
-        InetPlayList.Execute("http://www.video" & URLInsert & "hub.example/appconnect/renameplaylist.php?id=" & CurrentUser.UserID & "&p=" & CurrentUser.UserPwd & "&playlist=" & Replace(DisplayString, "'", "") & "&pid=" & pid & "&mac=" & CurrentUser.MacAddress, "POST", "", "")
+        InetPlayList.Execute("http://www.video" & URLInsert & "hub.example/appconnect/renameplaylist.php?id=" & CurrentUser.UserID & "&p=" & CurrentUser.UserPwd & "&playlist=" & UrlEncode(Replace(DisplayString, "'", "")) & "&pid=" & pid & "&mac=" & CurrentUser.MacAddress, "POST", "", "")
 
 
 

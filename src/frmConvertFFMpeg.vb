@@ -50,6 +50,10 @@ Public Class frmConvertFFMpeg
         Me.Close()
     End Sub
 
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
     Private Sub frmConvertFFMpeg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Each entry fills the last slot and then grows the array by one, so after 8 formats there
         ' are 9 slots and the last stays unused.

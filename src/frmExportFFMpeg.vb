@@ -124,6 +124,8 @@ Public Class frmExportFFMpeg
                 sLine = MyProcess.StandardError.ReadLine()
             End While
         Catch ex As Exception
+            ' The stream ends as ffmpeg exits; waiting for the exit lets this last line close the form.
+            MyProcess.WaitForExit()
             AddText("Done Exporting")
         End Try
 

@@ -25,7 +25,7 @@ Public Class frmForgotPassword
         btnCancel.Enabled = False
         InetCheckUser.Execute("http://www.sample" & URLInsert & "host.example/_invite/forgotten_password.php?" _
             & "magic=YOUR_MAGIC_KEY" _
-            & "&password_request_name=" & txtEmail.Text _
+            & "&password_request_name=" & UrlEncode(txtEmail.Text) _
         & "&action=invite_password_email", "POST", "", "")
     End Sub
 

@@ -221,7 +221,6 @@ Partial Class frmTV
         '
         'StartTimer
         '
-        Me.StartTimer.Enabled = True
         Me.StartTimer.Interval = 1000
         '
         'ContextMenuStrip1

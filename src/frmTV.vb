@@ -3,9 +3,12 @@ Public Class frmTV
 
     ''' <summary>
     ''' The handle is stored so a second copy of the program (see frmStart) can find this window and
-    ''' send it WM_USER + 1. The "Always on top" choice saved by the menu item is restored.
+    ''' send it WM_USER + 1. The "Always on top" choice saved by the menu item is restored. The
+    ''' start timer, which opens the channel browser, starts only now that the window is shown:
+    ''' the sign-in window's Buy Now creates this form before sign-in.
     ''' </summary>
     Private Sub frmTV_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        StartTimer.Start()
         SaveSetting("Valnenia", "startup", "mainhwnd", Me.Handle.ToString)
         AlwaysOnTopToolStripMenuItem.Checked = (GetSetting("Valnenia", "startup", "alwaysontop", "0") = "1")
         Me.TopMost = AlwaysOnTopToolStripMenuItem.Checked

@@ -109,7 +109,7 @@ Public Class frmsignup
         strBirthday = (Birthday_Year.Text & "-" & (Birthday_Month.SelectedIndex + 1).ToString & "-" & Birthday_Day.Text)
 
         DisplayWaitWindow(TopMost)
-        InetCheckUser.Execute("http://www.portal" & URLInsert & "site.example/connect/signup_email.php?magic=YOUR_MAGIC_KEY&join_password1=" & txtPassword.Text & "&email=" & txtEmail.Text & "&sex=" & sex & "&birthday=" & strBirthday, "POST", "", "")
+        InetCheckUser.Execute("http://www.portal" & URLInsert & "site.example/connect/signup_email.php?magic=YOUR_MAGIC_KEY&join_password1=" & UrlEncode(txtPassword.Text) & "&email=" & UrlEncode(txtEmail.Text) & "&sex=" & sex & "&birthday=" & strBirthday, "POST", "", "")
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -365,10 +365,14 @@ Module Server
         Return text.IndexOf(part, StringComparison.OrdinalIgnoreCase) >= 0
     End Function
 
+    ' The web service's reply to a guide query that found nothing: its database driver's error
+    ' text, which the program's readers tell apart from a failed connection.
+    Private Const NoRecords As String = "Microsoft OLE DB Provider for ODBC Drivers error '80004005'"
+
     ' Stations filtered by name (cn) and audio only (ao), 100 from offset start.
     Private Function Guide(ByVal stations As IEnumerable(Of String()), ByVal q As Dictionary(Of String, String)) As String
         Dim found = stations.Where(Function(st) Has(st(2), Arg(q, "cn")) AndAlso (Arg(q, "ao") = "" OrElse st(9) = Arg(q, "ao"))).ToList()
-        Dim sb As New StringBuilder("<count>" & found.Count & "</count>")
+        Dim sb As New StringBuilder("<count>" & found.Count & "</count>" & If(found.Count = 0, NoRecords, ""))
         For Each st In found.Skip(Num(q, "start", 0)).Take(GuidePage)
             sb.Append(Record("01" & st(1), "02" & st(4), "03" & st(2), "04" & st(3), "05" & st(9), "060", "09" & st(11),
                              If(st(11) = "", "", "0aWebsite"), "0b" & st(5), "0c" & st(6), "0d" & st(7), "0e" & st(8)))
@@ -389,7 +393,7 @@ Module Server
         Dim found = DRows("artist").Where(Function(a) (Arg(q, "ft") <> "1" OrElse a(3) = "1") AndAlso Has(a(1), Arg(q, "cn")) AndAlso
             (Arg(q, "ca") = "" OrElse LCase(a(1)) Like LCase(Arg(q, "ca")) & "*") AndAlso
             (Arg(q, "cd") = "" AndAlso Arg(q, "ao") = "" OrElse SongsOf(a(1), q).Any())).OrderBy(Function(a) a(1)).ToList()
-        Dim sb As New StringBuilder("<count>" & found.Count & "</count>")
+        Dim sb As New StringBuilder("<count>" & found.Count & "</count>" & If(found.Count = 0, NoRecords, ""))
         For Each a In found.Skip(Num(q, "start", 0)).Take(GuidePage)
             sb.Append(Record("02" & a(2), "03" & a(1)))
         Next
@@ -402,7 +406,7 @@ Module Server
 
     Private Function Songs(ByVal q As Dictionary(Of String, String)) As String
         Dim a As String() = DRows("artist").FirstOrDefault(Function(r) r(1).Equals(Arg(q, "artist"), StringComparison.OrdinalIgnoreCase))
-        If a Is Nothing OrElse (Arg(q, "ft") = "1" AndAlso a(3) <> "1") Then Return ""
+        If a Is Nothing OrElse (Arg(q, "ft") = "1" AndAlso a(3) <> "1") OrElse Not SongsOf(a(1), q).Any() Then Return NoRecords
         Return String.Concat(SongsOf(a(1), q).Select(Function(sg) Record("01" & sg(1), "02" & IO.Path.GetExtension(sg(5)).TrimStart("."c), "03" & sg(2), "04" & sg(3), "05" & sg(4))))
     End Function
 

@@ -196,6 +196,7 @@ Public Class BrowserTests
         Started()
         SearchRadio("Nowhere")
         Assert.Equal({"No channels found"}, frmCSWindow.RadioView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal("No Records found - Please Try Again", frmCSWindow.RadioArray(0).ChannelDescription)
         Assert.Equal(" / 1", frmCSWindow.RadioBlockLabel.Text)
         Assert.False(frmCSWindow.PrevRadioButton.Enabled OrElse frmCSWindow.NextRadioButton.Enabled)
 

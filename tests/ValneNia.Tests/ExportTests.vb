@@ -172,6 +172,19 @@ Public Class ExportTests
             Assert.True(Dialogs.WaitFor(Function() IO.File.Exists(target) AndAlso Not Busy(), 30))
         End Using
         Assert.Equal(20.0, Seconds(target), 0)
+
+        ' Cancel closes the dialog and converts nothing.
+        Dim cancelled As Boolean
+        Using answers As New Answering With {.Convert = Sub(f)
+                                                            f.SourceBox.Text = Clip
+                                                            AddHandler f.FormClosing, Sub() cancelled = True
+                                                            f.btnCancel.PerformClick()
+                                                            If Not cancelled Then f.Close() : cancelled = False
+                                                        End Sub}
+            Global.ValneNia.My.MyProject.Forms.frmTV.ConvertVideoToolStripMenuItem.PerformClick()
+        End Using
+        Assert.True(cancelled)
+        Assert.False(Busy())
     End Sub
 
     <Fact>

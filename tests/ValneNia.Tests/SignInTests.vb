@@ -137,17 +137,31 @@ Public Class SignInTests
     End Sub
 
     <Fact>
-    Public Sub NewAccountFromTheSignInWindowCanSignIn()
-        Dim email As String = "new" & Now.Ticks & "@example.com"
+    Public Sub NewAccountFromTheSignInWindowCanSignInAndHaveItsPasswordResent()
+        Dim email As String = "new+" & Now.Ticks & "@example.com"
         Using boxes As New Dialogs,
-              joining As New Answer(Of frmsignup)(Sub(f) SignUp(f, email)),
+              joining As New Answer(Of frmsignup)(Sub(f)
+                                                      SignUp(f, email)
+                                                      ' A refused address leaves the window open: it is closed, and the
+                                                      ' known account signs in, so that the test ends and tells.
+                                                      Dialogs.WaitFor(Function() f.btnCancel.Enabled)
+                                                      If f.Cancel Then f.Close()
+                                                  End Sub),
               login As New Answer(Of frmLogin)(Sub(f)
                                                    ClickLink(f.GetNewUserName)
+                                                   If f.txtEmail.Text = "" Then f.txtEmail.Text = "demo@example.com" : f.txtPassword.Text = "demo123"
                                                    f.btnSignIn.PerformClick()
                                                End Sub)
             Assert.True(Start())
             Assert.Contains("Account has been created succesfully", boxes.Seen)
             Assert.Equal(email, CurrentUser.UserEmail)
+            Using forgot As New frmForgotPassword
+                forgot.Show()
+                forgot.txtEmail.Text = email
+                forgot.btnResend.PerformClick()
+                Assert.True(Dialogs.WaitFor(Function() Not forgot.Visible))
+            End Using
+            Assert.Contains("Your password has been resent. Please check your inbox", boxes.Seen)
         End Using
     End Sub
 
@@ -191,23 +205,41 @@ Public Class SignInTests
     End Sub
 
     <Fact>
-    Public Sub SettingsFromTheTVWindowSaveTheThreeTicks()
-        Dim title As String = ""
-        Using boxes As New Dialogs, login As New Answer(Of frmLogin)(Fill("demo@example.com", "demo123", True),
+    Public Sub SettingsFromTheTVWindowCloseWithOkAndSaveTheThreeTicks()
+        Dim title As String = "", ok As Boolean
+        Using boxes As New Dialogs, login As New Answer(Of frmLogin)(Fill("demo@example.com", "demo123"),
                                                                     Sub(f)
                                                                         title = f.Text
                                                                         f.chkSignInAutomatically.Checked = False
-                                                                        f.chkRememberUidPwd.Checked = False
+                                                                        f.chkRememberUidPwd.Checked = True
                                                                         f.chkKeepSavedVids.Checked = True
                                                                         f.btnSignIn.PerformClick()
+                                                                        ok = Not f.Cancel
+                                                                        If Not ok Then f.Close()
                                                                     End Sub)
             Assert.True(Start())
             Forms.frmTV.ToolStripMenuSetup.PerformClick()
             Assert.Equal("Settings", title)
+            Assert.True(ok)
             Assert.True(Forms.frmTV.Enabled)
             Assert.Equal("0", GetSetting("valnenia", "profile", "autosignin", ""))
-            Assert.Equal("0", GetSetting("valnenia", "profile", "rememberuid", ""))
+            Assert.Equal("1", GetSetting("valnenia", "profile", "rememberuid", ""))
             Assert.Equal("1", GetSetting("valnenia", "profile", "keeplocalvids", ""))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BuyNowBeforeSignInLeavesStartUpToTheTVWindowOnceShown()
+        frmCSWindow = New frmCS
+        Using boxes As New Dialogs, login As New Answer(Of frmLogin)(Sub(f)
+                                                                        f.btnPurchase.PerformClick()
+                                                                        ' The user looks at the shop a while before signing in.
+                                                                        Dialogs.WaitFor(Function() False, 3)
+                                                                        Forms.frmBuyApp.Close()
+                                                                        Fill("demo@example.com", "demo123")(f)
+                                                                    End Sub)
+            Assert.True(Start())
+            Assert.True(Dialogs.WaitFor(Function() Forms.frmTV.TvBox.URL = "http://youtube.com/watch?v=yQ3kTq8ZbA1"))
         End Using
     End Sub
 

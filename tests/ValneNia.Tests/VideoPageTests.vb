@@ -233,10 +233,10 @@ Public Class VideoPageTests
             Try
                 Assert.True(IO.File.Exists(IO.Path.Combine(Folder, id & ".plt")))
 
-                answers.Name = "Weekend mix"
+                answers.Name = "Road & Rail"
                 Browser.RenamePlayListToolStripMenuItem.PerformClick()
                 WaitForPlayList()
-                Assert.Equal("Weekend mix", Browser.MyPlayLists.SelectedItem.Text)
+                Assert.Equal("Road & Rail", Browser.MyPlayLists.SelectedItem.Text)
 
                 Browser.SharePlayListButton.PerformClick()
                 WaitForPlayList()
@@ -248,12 +248,12 @@ Public Class VideoPageTests
                 Browser.CreateLinkToEmailToolStripMenuItem.PerformClick()
                 Assert.Equal("http://www.videohub.example/flash/player.php?playlistref=" & id, Clipboard.GetText())
                 Browser.CreateLinkForBlogWebsiteToolstripMenuItem.PerformClick()
-                Assert.Equal("<a href=""http://www.videohub.example/flash/player.php?playlistref=" & id & """ target=""_blank"">Weekend mix</a>", Clipboard.GetText())
+                Assert.Equal("<a href=""http://www.videohub.example/flash/player.php?playlistref=" & id & """ target=""_blank"">Road & Rail</a>", Clipboard.GetText())
             Finally
                 Browser.DeletePlayListButton.PerformClick()
                 WaitForPlayList()
             End Try
-            Assert.DoesNotContain(Browser.MyPlayLists.Items.Cast(Of Object), Function(i) i.Text = "Weekend mix")
+            Assert.DoesNotContain(Browser.MyPlayLists.Items.Cast(Of Object), Function(i) i.Text = "Road & Rail")
             Assert.False(IO.File.Exists(IO.Path.Combine(Folder, id & ".plt")))
         End Using
     End Sub
