@@ -124,8 +124,6 @@ Public Class frmExportFFMpeg
                 sLine = MyProcess.StandardError.ReadLine()
             End While
         Catch ex As Exception
-            ' The stream ends as ffmpeg exits; waiting for the exit lets this last line close the form.
-            MyProcess.WaitForExit()
             AddText("Done Exporting")
         End Try
 
@@ -179,7 +177,9 @@ Public Class frmExportFFMpeg
             Application.DoEvents()
         End If
 
-        ' below checks the exiting of the module
+        ' below checks the exiting of the module; the streams' last lines ("Done", "Done Exporting")
+        ' come as ffmpeg exits, before HasExited may tell it, so for them the exit is waited for
+        If m_TextToAdd.StartsWith("Done") Then MyProcess.WaitForExit()
         If MyProcess.HasExited Then
             ' Closing is left to CloseTimer a second later rather than done inside this Invoke
             ' callback.
