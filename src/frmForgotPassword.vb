@@ -38,6 +38,8 @@ Public Class frmForgotPassword
             ' response has arrived.
             Case 11
                 MsgBox("Could not Connect to Server, check your internet settings and try again")
+                btnResend.Enabled = True
+                btnCancel.Enabled = True
             Case 12
                 PageData = InetCheckUser.GetChunk(1024)
                 ' GetChunk returns an empty string once the reply has been read completely.

@@ -200,7 +200,7 @@ Public Class frmJalsaRelAccount
 
         JalsaRelPassword.Text = Trim(JalsaRelPassword.Text)
 
-        If LCase(JalsaRelID.Text) <> LCase(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profileid", "")) Or LCase(JalsaRelPassword.Text) <> LCase(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profilepassword", "")) Or LCase(ProfileEmail.Text) <> LCase(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profileemail", "")) Then
+        If LCase(JalsaRelID.Text) <> LCase(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profileid", "")) Or JalsaRelPassword.Text <> GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profilepassword", "") Or LCase(ProfileEmail.Text) <> LCase(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profileemail", "")) Then
 
 
             btnOK.Enabled = False

@@ -120,6 +120,7 @@ Public Class frmsignup
         Dim BufferHolder As String = ""
         Select Case e.state
             Case icError
+                HideWaitWindow()
                 MsgBox("Could not Connect to Server, check your internet settings and try again")
             Case icResponseCompleted
                 Dim result As String = InetCheckUser.GetChunk(1024, 0) 'read in chunks of 1024 characters
@@ -150,7 +151,7 @@ Public Class frmsignup
 
         End Select
 
-        btnSignUp.Enabled = True : btnCancel.Enabled = True
+        If e.state = icError Or e.state = icResponseCompleted Then btnSignUp.Enabled = True : btnCancel.Enabled = True
     End Sub
 
     Private Sub frmsignup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -173,6 +173,12 @@ Public Class SignInTests
             Assert.True(Dialogs.WaitFor(Function() boxes.Seen.Count > 0))
             Assert.Equal("This Email Address is already in use", boxes.Seen(0))
             Assert.True(Dialogs.WaitFor(Function() f.btnCancel.Enabled))
+            ' A request that fails closes the wait window too.
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+            f.btnSignUp.PerformClick()
+            Assert.True(Dialogs.WaitFor(Function() boxes.Seen.Count > 1))
+            Assert.StartsWith("Could not Connect to Server", boxes.Seen(1))
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(w) w.Visible AndAlso w.Controls.OfType(Of Label).Any(Function(l) l.Text = "Please wait..."))
             f.btnCancel.PerformClick()
             Assert.False(f.Visible)
             Assert.True(f.Cancel)
@@ -197,6 +203,13 @@ Public Class SignInTests
         Using boxes As New Dialogs, f As New frmForgotPassword
             f.Show()
             f.txtEmail.Text = "nobody@example.com"
+            ' A request that fails leaves the buttons to try again.
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+            f.btnResend.PerformClick()
+            Assert.True(Dialogs.WaitFor(Function() boxes.Seen.Count > 0))
+            Assert.True(f.btnResend.Enabled AndAlso f.btnCancel.Enabled)
+            boxes.Seen.Clear()
+            StubServer.Ensure()
             f.btnResend.PerformClick()
             Assert.True(Dialogs.WaitFor(Function() Not f.Visible))
             Assert.Equal({"Invalid Username"}, boxes.Seen)
