@@ -31,15 +31,15 @@ Partial Public Class frmCS
                     ' end marker is never parsed.
                     WebData = Mid(WebData, InStr(LCase(WebData), Chr(1) & "ff") + 3)
                 End If
+                Vids(Vids.GetUpperBound(0)).AudioPicture = ""
+                Vids(Vids.GetUpperBound(0)).LinkURL = ""
+                Vids(Vids.GetUpperBound(0)).Personal = False
+                Vids(Vids.GetUpperBound(0)).IsMain = False
+                Vids(Vids.GetUpperBound(0)).ChannelType = ""
+                ' Requires a selected artist, because SelectedItems(0) throws when nothing is
+                ' selected.
+                Vids(Vids.GetUpperBound(0)).ChannelName = VideoCodeArtistView.SelectedItems(0).Text
                 Do While Len(line) > 0
-                    Vids(Vids.GetUpperBound(0)).AudioPicture = ""
-                    Vids(Vids.GetUpperBound(0)).LinkURL = ""
-                    Vids(Vids.GetUpperBound(0)).Personal = False
-                    Vids(Vids.GetUpperBound(0)).IsMain = False
-                    Vids(Vids.GetUpperBound(0)).ChannelType = ""
-                    ' Requires a selected artist, because SelectedItems(0) throws when nothing is
-                    ' selected.
-                    Vids(Vids.GetUpperBound(0)).ChannelName = VideoCodeArtistView.SelectedItems(0).Text
                     TempData = Mid(line, 1, 2)
                     If TempData = "01" Then
                         ' CLng throws on a non-numeric ID, which ends the whole parse.
@@ -169,7 +169,7 @@ Partial Public Class frmCS
                 FeaturedSongs(FeaturedSongs.GetUpperBound(0)).ChannelType = ""
                 FeaturedSongs(FeaturedSongs.GetUpperBound(0)).ChannelName = FeaturedArtistView.SelectedItems(0).Text
                 ' Featured songs default to "flv" unless a "02" field supplies another type.
-                ' Unlike the song list, these defaults are set once per record, before its fields
+                ' As in the song list, these defaults are set once per record, before its fields
                 ' are read.
                 FeaturedSongs(FeaturedSongs.GetUpperBound(0)).ChannelType = "flv"
                 Do While Len(line) > 0

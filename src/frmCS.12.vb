@@ -173,7 +173,7 @@ Partial Public Class frmCS
                         WholeTag = Trim(Mid(TempW, 1, InStr(TempW, " ") - 1)).ToLower
                         TempW = Trim(Mid(TempW, InStr(TempW, " ")))
                     Else
-                        WholeTag = TempW
+                        WholeTag = TempW.ToLower
                         TempW = ""
                     End If
                     ' Strips quotes, brackets and commas, so "(live)" and "live," both match

@@ -158,7 +158,7 @@ Partial Public Class frmCS
         If blockstartFav < 0 Then blockstartFav = 0
         ' Shows the block number; an offset of 200 displays as block 3.
         MyCurrentChannelBlock.Text = (blockstartFav / 100) + 1
-        VideoSearchButton.PerformClick()
+        FavouritesSearchButton.PerformClick()
     End Sub
 
     Private Sub PrevFavouritesButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevFavouritesButton.MouseDown
@@ -175,7 +175,7 @@ Partial Public Class frmCS
         FirstSearch = False
         blockstartFav += 100
         MyCurrentChannelBlock.Text = (blockstartFav / 100) + 1
-        RadioSearchButton.PerformClick()
+        FavouritesSearchButton.PerformClick()
 
     End Sub
 

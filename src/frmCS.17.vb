@@ -405,6 +405,7 @@ Partial Public Class frmCS
 
         MyCurrentPodCastBlock.Text = (BlockStartPodCast / 100) + 1
 
+        FirstSearch = False
         LoadPodCasts()
 
     End Sub
@@ -424,13 +425,15 @@ Partial Public Class frmCS
                 End If
 
                 'Check row number
-                If MyCurrentPodCastBlock.TextLength = 0 Then MyCurrentPodCastBlock.Text = BlockStartPodCast
+                If MyCurrentPodCastBlock.TextLength = 0 Then MyCurrentPodCastBlock.Text = (BlockStartPodCast / 100) + 1
                 ' The label's text from its fourth character onward is read as the upper limit of
                 ' the page box.
                 If CLng(MyCurrentPodCastBlock.Text) > CLng(Mid(MyCurrentPodCastBlockLabel.Text, 4)) Then MyCurrentPodCastBlock.Text = Trim(Mid(MyCurrentPodCastBlockLabel.Text, 4))
-                If CLng(MyCurrentPodCastBlock.Text) < 0 Then MyCurrentPodCastBlock.Text = 1
+                If CLng(MyCurrentPodCastBlock.Text) < 1 Then MyCurrentPodCastBlock.Text = 1
 
-                BlockStartPodCast = MyCurrentPodCastBlock.Text
+                ' Page n starts at result 100 * (n - 1), e.g. page 3 starts at 200.
+                FirstSearch = False
+                BlockStartPodCast = 100 * (CLng(MyCurrentPodCastBlock.Text) - 1)
                 ' The box stays disabled while LoadPodCasts runs, so no new page can be typed in
                 ' meanwhile.
                 MyCurrentPodCastBlock.Enabled = False
@@ -468,6 +471,7 @@ Partial Public Class frmCS
         If BlockStartPodCast < 0 Then BlockStartPodCast = 0
 
         MyCurrentPodCastBlock.Text = (BlockStartPodCast / 100) + 1
+        FirstSearch = False
         LoadPodCasts()
 
     End Sub
@@ -504,6 +508,7 @@ Partial Public Class frmCS
 
         End If
 
+        If PodCastTrackView.SelectedItems.Count = 0 Then Exit Sub
         Select Case PodCastTrackArray(mainmod.frmCSWindow.PodCastTrackView.SelectedItems(0).Tag.ToString).ChannelType
 
             Case "qt"
