@@ -65,7 +65,7 @@ Class ComboBoxIconItem
     'no controle ComboIcon 
     Private _text As String = "" 'Texto 
     Private _tag As String 'Tag
-    Private _imageIndex As Int32 'Indice do icone
+    Private _imageIndex As Int32 = -1 'Indice do icone
 
     Public Property Tag() As String
         Get

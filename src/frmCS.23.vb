@@ -15,9 +15,14 @@ Partial Public Class frmCS
         strVideoID = ""
 
         Select Case e.state
-            ' Errors are not handled. The loading indicator is hidden only when a response
-            ' completes.
+            ' A failed request hides the loading indicator as a completed response does, and says so.
             Case InetCtlsObjects.StateConstants.icError
+                WhatSearchDragSource = Nothing
+                LoadingLabel.Text = "Searching for Videos"
+                LoadingLabel.Hide()
+                ButtonCancelSearch.Hide()
+                LoadingPicture.Hide()
+                MsgBox("Could not Connect to Server, check your internet settings and try again")
             Case InetCtlsObjects.StateConstants.icResponseCompleted
                 strVideoChunk = InetPlayList.GetChunk(1024)
 
@@ -232,6 +237,7 @@ Partial Public Class frmCS
                     Try
                         IO.File.WriteAllText(MyPlayLists.SelectedItem.tag, strPlayListChunck)
                     Catch ex As Exception
+                        MsgBox("This playlist could not be saved")
                     End Try
                 End If
 
@@ -314,6 +320,7 @@ Partial Public Class frmCS
                     Try
                         IO.File.WriteAllText(MyPlayLists.SelectedItem.tag, strPlayListChunck)
                     Catch ex As Exception
+                        MsgBox("This playlist could not be saved")
                     End Try
                     FinalSearchDragSource = Nothing
 
@@ -412,7 +419,7 @@ Partial Public Class frmCS
                     ' Runs in descending order so each tile copies its left neighbour before that
                     ' neighbour is overwritten. With new tile 6 and a drop on 2: 6 takes 5, down
                     ' to 3 taking 2, which frees tile 2.
-                    For intCount = intCount - 1 To iDragTargetIndex + 1 Step -1
+                    For intCount = intCount To iDragTargetIndex + 1 Step -1
                         Dim aCurrCTL As Array = PlayListPanel.Controls.Find("PlayList_" & intCount, False)
                         Dim aPrevCTL As Array = PlayListPanel.Controls.Find("PlayList_" & intCount - 1, False)
                         aCurrCTL(0).backgroundimage = aPrevCTL(0).backgroundimage
@@ -478,6 +485,7 @@ Partial Public Class frmCS
                     Try
                         IO.File.WriteAllText(MyPlayLists.SelectedItem.tag, strPlayListChunck)
                     Catch ex As Exception
+                        MsgBox("This playlist could not be saved")
                     End Try
 
                     ' Without a local copy, the video is either saved now or the save button is

@@ -33,6 +33,7 @@ Partial Public Class frmCS
         Try
             InetSharedPlayList.Execute("http://www.videolist" & URLInsert & "host.example/connect/getsharedplaylist.php?id=" & CurrentUser.UserID & "&p=" & CurrentUser.UserPwd & "&playlistid=" & PlayList & "&mac=" & CurrentUser.MacAddress, "POST")
         Catch ex As Exception
+            MsgBox("This playlist could not be loaded." & vbNewLine & "Please check your settings and try again")
         End Try
     End Sub
     Private Sub InetSharedPlayList_StateChanged(ByVal sender As System.Object, ByVal e As AxInetCtlsObjects.DInetEvents_StateChangedEvent) Handles InetSharedPlayList.StateChanged
@@ -41,7 +42,7 @@ Partial Public Class frmCS
         With InetSharedPlayList
             Select Case e.state
                 Case 11
-
+                    MsgBox("This playlist could not be loaded." & vbNewLine & "Please check your settings and try again")
                 Case 12
                     Chunk = .GetChunk(1024)
                     While Len(Chunk) > 0

@@ -406,6 +406,7 @@ Partial Public Class frmCS
       Try
         inetFavs.Execute("http://www.sample" & URLInsert & "tv.example/mboxconnect/radiotvguide.php?ipc=" & IPC & "&mt=wm&id=" & _UserId & "&p=" & _UserPWd & "&mac=" & CurrentUser.MacAddress & s, "POST", "", "")
       Catch
+        ProcessChannels("")
       End Try
 
     End If
