@@ -184,6 +184,8 @@ Partial Public Class frmCS
             Try
                 InetTV.Execute("http://www.media" + URLInsert + "guide.example/connect/radiotvguide.php?ipc=" + IPC + "&mt=wm&id=" + S1 + "&p=" + S2 + "&full=yes&mac=" + CurrentUser.MacAddress + MyQuery, "POST", "", "")
             Catch
+                Cursor.Current = Cursors.Default
+                isTVBusy = False
             End Try
 
         Else
@@ -191,6 +193,8 @@ Partial Public Class frmCS
             Try
                 InetTV.Execute("http://www.media" + URLInsert + "guide.example/connect/radiotvguide.php?ipc=" + IPC + "&mt=wm&full=yes&mac=" + CurrentUser.MacAddress + MyQuery, "POST", "", "")
             Catch
+                Cursor.Current = Cursors.Default
+                isTVBusy = False
             End Try
 
         End If

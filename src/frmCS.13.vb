@@ -48,11 +48,15 @@ Partial Public Class frmCS
                     "&mt=wm&id=" & UID & _
                     "&p=" & UPW & "&full=yes" & "&mac=" & mainmod.CurrentUser.MacAddress & SearchString, "POST", "", "")
             Catch
+                Cursor.Current = Cursors.Default
+                isRadioBusy = False
             End Try
         Else
             Try
                 InetRadio.Execute("http://www.stream" & mainmod.URLInsert & "guide.example/connect/radiotvguide.php?ipc=" & mainmod.IPC & "&mt=wm&full=yes&mac=" & mainmod.CurrentUser.MacAddress & SearchString, "POST", "", "")
             Catch
+                Cursor.Current = Cursors.Default
+                isRadioBusy = False
             End Try
         End If
     End Sub

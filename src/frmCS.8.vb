@@ -232,6 +232,8 @@ Partial Public Class frmCS
         Try
             InetVideoCodeArtists.Execute("http://www.stream" & URLInsert & "hub.example/svcconnect/videocodeguide_artist.php?full=yes" & strSearch, "POST", "", "")
         Catch
+            Cursor.Current = Cursors.Default
+            isMusicBusy = False
         End Try
 
     End Sub
@@ -285,6 +287,8 @@ Partial Public Class frmCS
         Try
             InetFeaturedArtist.Execute("http://www.stream" & URLInsert & "hub.example/svcconnect/videocodeguide_artist.php?ft=1&full=yes" & strSearch, "POST", "", "")
         Catch
+            Cursor.Current = Cursors.Default
+            isFeaturedArtistBusy = False
         End Try
 
     End Sub
@@ -313,6 +317,8 @@ Partial Public Class frmCS
         Try
             InetVideoCodeSongs.Execute("http://www.stream" & URLInsert & "hub.example/svcconnect/videocodeguide_song.php?mt='wmv'" & strSearch, "POST", "", "")
         Catch
+            Cursor.Current = Cursors.Default
+            isMusicBusy = False
         End Try
 
     End Sub
@@ -342,6 +348,8 @@ Partial Public Class frmCS
         Try
             InetFeaturedSongs.Execute("http://www.stream" & URLInsert & "hub.example/svcconnect/videocodeguide_song.php?ft=1" & strSearch, "POST", "", "")
         Catch
+            Cursor.Current = Cursors.Default
+            isFeaturedArtistBusy = False
         End Try
 
     End Sub
