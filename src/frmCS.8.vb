@@ -130,9 +130,9 @@ Partial Public Class frmCS
                 Next
                 If Not ExitFor Then
                     ChannelsByName.Groups.Add(Channels(I).Country & ", " & Channels(I).ChannelType & ", " & Channels(I).Language, Channels(I).Country & ", " & Channels(I).ChannelType & ", " & Channels(I).Language)
-                    ChannelsByName.Items(I).Group = ChannelsByName.Groups(ChannelsByName.Groups.Count - 1)
+                    ChannelsByName.Items(ChannelsByName.Items.Count - 1).Group = ChannelsByName.Groups(ChannelsByName.Groups.Count - 1)
                 Else
-                    ChannelsByName.Items(I).Group = ChannelsByName.Groups(CurIndex)
+                    ChannelsByName.Items(ChannelsByName.Items.Count - 1).Group = ChannelsByName.Groups(CurIndex)
                 End If
             End If
         Next

@@ -155,7 +155,7 @@ Partial Public Class frmCS
 
                 IsOK = False
 
-                If TVArray(p).Country.Trim.Length = 0 Then
+                If Trim(TVArray(p).Country).Length = 0 Then
                     SubCat = TVArray(p).ChannelType & ", " & TVArray(p).Language
                 Else
                     SubCat = TVArray(p).Country & ", " & TVArray(p).ChannelType & ", " & TVArray(p).Language
@@ -171,9 +171,9 @@ Partial Public Class frmCS
                 If IsOK = False Then
 
                     TVView.Groups.Add(SubCat, SubCat)
-                    TVView.Items(p).Group = TVView.Groups(TVView.Groups.Count - 1)
+                    TVView.Items(TVView.Items.Count - 1).Group = TVView.Groups(TVView.Groups.Count - 1)
                 Else
-                    TVView.Items(p).Group = TVView.Groups(gl)
+                    TVView.Items(TVView.Items.Count - 1).Group = TVView.Groups(gl)
                 End If
 
             End If
@@ -351,7 +351,7 @@ Partial Public Class frmCS
 
                 IsOK = False
 
-                If RadioArray(p).Country.Trim.Length = 0 Then
+                If Trim(RadioArray(p).Country).Length = 0 Then
                     SubCat = RadioArray(p).ChannelType & ", " & RadioArray(p).Language
                 Else
                     SubCat = RadioArray(p).Country & ", " & RadioArray(p).ChannelType & ", " & RadioArray(p).Language
@@ -367,9 +367,9 @@ Partial Public Class frmCS
                 If IsOK = False Then
 
                     RadioView.Groups.Add(SubCat, SubCat)
-                    RadioView.Items(p).Group = RadioView.Groups(RadioView.Groups.Count - 1)
+                    RadioView.Items(RadioView.Items.Count - 1).Group = RadioView.Groups(RadioView.Groups.Count - 1)
                 Else
-                    RadioView.Items(p).Group = RadioView.Groups(gl)
+                    RadioView.Items(RadioView.Items.Count - 1).Group = RadioView.Groups(gl)
                 End If
 
             End If

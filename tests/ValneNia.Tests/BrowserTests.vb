@@ -180,6 +180,10 @@ Public Class BrowserTests
     <Fact>
     Public Sub RadioPageFindsAndPlaysAStation()
         Started()
+        ' A station listed without a country is grouped by its type and language.
+        GetType(frmCS).GetMethod("ProcessRadio", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmCSWindow,
+            {"<count>1</count>" & Chr(1) & "00" & Chr(1) & "01509" & Chr(1) & "02Music" & Chr(1) & "03Open Air" & Chr(1) & "051" & Chr(1) & "0eDutch" & Chr(1) & "ff"})
+        Assert.Equal("Music, Dutch", frmCSWindow.RadioView.Items(0).Group.Header)
         SearchRadio("Harbour")
         Assert.Equal({"Harbour FM"}, frmCSWindow.RadioView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Choose(frmCSWindow.RadioView, 0)
