@@ -269,7 +269,7 @@ Partial Public Class frmCS
                     FirstSearch = False
                     blockstartFav = 100 * (CLng(MyCurrentChannelBlock.Text) - 1)
                     MyCurrentChannelBlock.Enabled = False
-                    VideoSearchButton.PerformClick()
+                    FavouritesSearchButton.PerformClick()
                     MyCurrentChannelBlock.Enabled = True
                 End If
             Case Else
