@@ -16,6 +16,7 @@ Partial Public Class frmCS
     Private Sub ExportVideo(ByVal UnitType As String)
         Dim RetVal
         Dim FoundPlayer As Boolean
+        Dim PSPName As String = ""
         Dim DLChannels As Integer
         Dim Download As Boolean
 
@@ -78,12 +79,13 @@ Partial Public Class frmCS
             Case "archos"
                 name = Application.StartupPath & "\archos\" & name & ".avi"
                 parameter = " -acodec adpcm_ima_wav "
-                ' A failure to create the folder is ignored here, and the later placeholder write
-                ' into it then throws.
+                ' A folder that cannot be created is told and stops the export.
                 If Not IO.Directory.Exists(Application.StartupPath & "\archos") Then
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\archos")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 ' A False result from Msgbox_Once cancels the export.
@@ -96,6 +98,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\sweexblizzard")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("Your file will be stored in " & Application.StartupPath & "\sweexblizzard." & vbCrLf & _
@@ -107,6 +111,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\sweexblaze")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("Your file will be stored in " & Application.StartupPath & "\sweexblaze." & vbCrLf & _
@@ -118,6 +124,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\itunes")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("Your file will be stored in " & Application.StartupPath & "\itunes." & vbCrLf & _
@@ -129,6 +137,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\quicktime")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("Your file will be stored in " & Application.StartupPath & "\quicktime.") Then Exit Sub
@@ -144,6 +154,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\psp")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
 
@@ -162,7 +174,7 @@ Partial Public Class frmCS
                     If PSPuse = MsgBoxResult.Yes Then FoundPlayer = True
                 End If
 
-                ' FoundPlayer only chooses the wording of this message.
+                ' With FoundPlayer the video also goes to the PSP, under a number free in both folders.
                 If FoundPlayer Then
                     If Not Msgbox_Once("The File will also be stored in " & Application.StartupPath & "\psp") Then Exit Sub
                 Else
@@ -172,8 +184,9 @@ Partial Public Class frmCS
                     ' PadRight pads only the literal "\psp\M4V" to make room for the counter
                     ' digits. aL = 1 gives "\psp\M4V0000" & "1" = M4V00001.MP4, and aL = 12345
                     ' gives M4V12345.MP4, so names stay eight characters long.
-                    If Not System.IO.File.Exists(Application.StartupPath & "\psp\M4V".PadRight(13 - aL.ToString.Length, "0") & aL.ToString & ".MP4") Then
+                    If Not System.IO.File.Exists(Application.StartupPath & "\psp\M4V".PadRight(13 - aL.ToString.Length, "0") & aL.ToString & ".MP4") AndAlso Not (FoundPlayer AndAlso System.IO.File.Exists(FindPSPVideoFolder() & "\M4V".PadRight(9 - aL.ToString.Length, "0") & aL.ToString & ".MP4")) Then
                         name = Application.StartupPath & "\psp\M4V".PadRight(13 - aL.ToString.Length, "0") & aL.ToString & ".MP4"
+                        If FoundPlayer Then PSPName = FindPSPVideoFolder() & "\M4V".PadRight(9 - aL.ToString.Length, "0") & aL.ToString & ".MP4"
                         Exit For
                     End If
                 Next aL
@@ -185,6 +198,7 @@ Partial Public Class frmCS
                 ' The thumbnail shares the video's base name with a THM extension, so M4V00001.MP4
                 ' gets M4V00001.THM. Image.Save gets the path with this system's separators.
                 PictureBox1.Image.Save((Mid(name, 1, Len(name) - 3) & "THM").Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
+                If FoundPlayer Then PictureBox1.Image.Save((Mid(PSPName, 1, Len(PSPName) - 3) & "THM").Replace("\", IO.Path.DirectorySeparatorChar), Imaging.ImageFormat.Jpeg)
             Case "mp3"
                 name = Application.StartupPath & "\mp3\" & name & ".mp3"
                 parameter = " -metadata title=""" & title & """ "
@@ -192,6 +206,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\mp3")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("The file will be stored in " & Application.StartupPath & "\mp3.") Then Exit Sub
@@ -202,6 +218,8 @@ Partial Public Class frmCS
                     Try
                         IO.Directory.CreateDirectory(Application.StartupPath & "\wav")
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 If Not Msgbox_Once("The file will be stored in " & Application.StartupPath & "\wav.") Then Exit Sub
@@ -220,11 +238,11 @@ Partial Public Class frmCS
                 splitName = name
                 splitName = Mid(splitName, 1, Len(splitName) - 4)
                 If splitName.EndsWith(")") Then
-                    ' The name is reversed and its ")" dropped, so Val reads the counter from the
-                    ' end. LastIndexOf is zero-based while Mid is one-based, so the cut keeps
-                    ' everything before the "(".
+                    ' The name is reversed and its ")" dropped; the digits before the "(" are turned
+                    ' back, so "(10)" reads as 10. LastIndexOf is zero-based while Mid is one-based,
+                    ' so the cut keeps everything before the "(".
                     splitName = Mid(StrReverse(splitName), 2)
-                    FileCount = Val(splitName)
+                    FileCount = Val(StrReverse(Mid(splitName, 1, splitName.IndexOf("("))))
                     FileCount += 1
                     splitName = StrReverse(splitName)
                     splitName = Mid(splitName, 1, splitName.LastIndexOf("("))
@@ -252,6 +270,7 @@ Partial Public Class frmCS
             Progress.ExportFlash = True
             Progress.OutPutFile = name
             Progress.OutPutParam = parameter
+            Progress.CopyTo = PSPName
             Progress.Opacity = 1
             Progress.Show()
             Progress.Timer1.Enabled = True
@@ -301,6 +320,7 @@ Partial Public Class frmCS
             exportff.OutPutFile = name
             exportff.OutPutParam = parameter
             exportff.Inputfile = AppTempFile
+            exportff.CopyTo = PSPName
             exportff.Opacity = 1
             exportff.StartTimer.Start()
             exportff.Text = "Exporting " & PlayListArray(myPlayList(0).tag).ChannelName

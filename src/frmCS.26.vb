@@ -66,6 +66,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\archos\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -82,6 +84,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\sweexblizzard\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -98,6 +102,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\sweexblaze\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -118,6 +124,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\itunes\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -139,6 +147,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\quicktime\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -159,6 +169,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\mp3\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -180,6 +192,8 @@ Partial Public Class frmCS
                     Try
                         Directory.CreateDirectory(Application.StartupPath & "\wav\" & it)
                     Catch ex As Exception
+                        MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
+                        Exit Sub
 
                     End Try
                 End If
@@ -203,6 +217,7 @@ Partial Public Class frmCS
         Do While k(0).tag > -1
 
             OutString = ""
+            NewNumber = 0
             For m = 1 To PlayListArray(k(0).tag).ChannelName.Length
                 If Mid(PlayListArray(k(0).tag).ChannelName, m, 1) Like "[a-z,0-9,A-Z]" Then
                     OutString += Mid(PlayListArray(k(0).tag).ChannelName, m, 1)

@@ -114,10 +114,9 @@ Public Class frmConvertFFMpeg
         StrTitle = Mid(ConvertType.Text, 1, InStr(ConvertType.Text, "(") - 1)
         Ext = Mid(ConvertType.Text, InStr(ConvertType.Text, "(") + 1)
         Ext = Mid(Ext, 1, Ext.Length - 1)
-        ' LastIndexOf is zero-based and Mid is one-based, so this keeps everything before the dot,
-        ' e.g. "C:\clip.3gp" becomes "C:\clip" then "C:\clip.flv". The source name must contain a
-        ' dot.
-        SaveFileDialog1.FileName = Mid(SourceBox.Text, 1, SourceBox.Text.LastIndexOf(".")) & Ext
+        ' The source's extension is swapped for the target's, e.g. "C:\clip.3gp" becomes
+        ' "C:\clip.flv"; a source name with no extension just gets it added.
+        SaveFileDialog1.FileName = IO.Path.ChangeExtension(SourceBox.Text, Ext)
         SaveFileDialog1.Filter = StrTitle & "|*" & Ext
         If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         TargetBox.Text = SaveFileDialog1.FileName

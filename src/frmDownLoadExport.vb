@@ -95,7 +95,8 @@ Public Class frmDownLoadExport
         Dim j As Integer = 0
         Dim tempNumber As Integer
         While j < 201
-            ' A file shorter than 201 bytes throws here and is reported as not exportable.
+            ' A file shorter than 201 bytes throws here and is reported as not exportable, and the
+            ' queue goes on with the next clip.
             Try
 
                 tempNumber = binFile(j) - Val(temp3.Chars(acount))
@@ -106,6 +107,7 @@ Public Class frmDownLoadExport
                 binFile(j) = tempNumber
             Catch ex As Exception
                 MsgBox("This file could not be exported")
+                DownLoadComplete(ArrayIndex)
                 Exit Sub
             End Try
 

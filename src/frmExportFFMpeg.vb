@@ -10,9 +10,12 @@ Public Class frmExportFFMpeg
     Dim m_OutPutThread As Thread
     Dim m_ErrorThread As Thread
     Dim m_TextToAdd As String
+    Dim m_TextLock As New Object
     Friend Inputfile As String
     Friend OutPutFile As String
     Friend OutPutParam As String
+    ''' <summary>Where the finished file is copied to as well, e.g. a PSP; empty for none.</summary>
+    Friend CopyTo As String = ""
     Dim TotalTime As Integer
     Dim TotalFrames As Integer
     Friend ProgressIndex As Integer = 0
@@ -79,7 +82,10 @@ Public Class frmExportFFMpeg
             m_ErrorThread.IsBackground = True
             m_ErrorThread.Start()
         Catch ex As Exception
-
+            ' An encoder that cannot start is told, and the form closes so that ExportParent hears
+            ' of it.
+            MsgBox("This file could not be exported" & vbCrLf & ex.Message)
+            CloseTimer.Start()
         End Try
     End Sub
 
@@ -130,10 +136,12 @@ Public Class frmExportFFMpeg
     End Sub
 
     Private Sub AddText(ByVal Text As String)
-        m_TextToAdd = Text
-        ' Invoke runs on the UI thread and blocks until it finishes, so this thread cannot
-        ' overwrite m_TextToAdd before it is read.
-        Me.Invoke(New MethodInvoker(AddressOf AddTextToTextBox))
+        ' Invoke runs on the UI thread and blocks until it finishes, and the lock keeps the other
+        ' reader thread out meanwhile, so m_TextToAdd is not overwritten before it is read.
+        SyncLock m_TextLock
+            m_TextToAdd = Text
+            Me.Invoke(New MethodInvoker(AddressOf AddTextToTextBox))
+        End SyncLock
     End Sub
 
     Private Sub AddTextToTextBox()
@@ -142,8 +150,8 @@ Public Class frmExportFFMpeg
         Dim newval As Integer
         Dim valu As String
         ' Example: "Duration: 00:01:30.40, start..." gives 0*3600 + 1*60 + CLng(30.40) = 90
-        ' seconds. Only the first Duration line counts.
-        If InStr(m_TextToAdd, "Duration", CompareMethod.Binary) > 0 And TotalTime = 0 Then
+        ' seconds. Only the first Duration line counts, and "Duration: N/A" (a stream) leaves it 0.
+        If InStr(m_TextToAdd, "Duration", CompareMethod.Binary) > 0 And TotalTime = 0 And InStr(m_TextToAdd, "Duration: N/A", CompareMethod.Binary) = 0 Then
 
             valu = VB.Mid(m_TextToAdd, InStr(m_TextToAdd, "Duration") + 9)
             valu = Trim(VB.Mid(valu, 1, InStr(valu, ",") - 1))
@@ -160,8 +168,8 @@ Public Class frmExportFFMpeg
             TotalFrames = Val(valu)
             TotalFrames = TotalTime * TotalFrames
         End If
-        ' display time
-        If InStr(m_TextToAdd, "time=", CompareMethod.Binary) > 0 Then
+        ' display time, once the whole length is known
+        If InStr(m_TextToAdd, "time=", CompareMethod.Binary) > 0 And TotalTime > 0 Then
             m_TextToAdd = VB.Mid(m_TextToAdd, InStr(m_TextToAdd, "time=") + 5)
             ' Example: time=45.00 gives 45; with TotalTime 90 that is 50. Values above 100 are
             ' skipped because the bar's Maximum is 100.
@@ -192,6 +200,14 @@ Public Class frmExportFFMpeg
 
     Private Sub CloseTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseTimer.Tick
         CloseTimer.Stop()
+        ' Once ffmpeg has written the file whole, it is copied to CopyTo.
+        If CopyTo <> "" Then
+            Try
+                If MyProcess.ExitCode = 0 Then IO.File.Copy(OutPutFile, CopyTo)
+            Catch ex As Exception
+                MsgBox("The file could not be copied to " & CopyTo & vbCrLf & ex.Message)
+            End Try
+        End If
         Try
             Me.Close()
         Catch ex As Exception

@@ -11,6 +11,7 @@ Public Class frmSaveFlash
     Public FlashDownload As String = ""
     Public OutPutParam As String = " "
     Public OutPutFile As String = ""
+    Public CopyTo As String = ""
     Public ExportFlash As Boolean = False
     Public ProgressIndex As Integer = 0
     Public OrgDownloadURL As String = ""
@@ -191,7 +192,10 @@ Public Class frmSaveFlash
                     ' that file back.
                     My.Computer.FileSystem.WriteAllBytes(FlashDownload, y, False)
                     If ExportFlash = True Then ExportFlashFile()
-                Catch
+                Catch ex As Exception
+                    ' A failure is told; in the export queue the queue then goes on.
+                    MsgBox("This file could not be saved" & vbCrLf & ex.Message)
+                    If ExportFlash And Me.Opacity = 0 Then ExportParent.DownLoadComplete(ProgressIndex)
                 End Try
             Else
                 Dim xmltext As String
@@ -552,6 +556,7 @@ Public Class frmSaveFlash
 
         FlashEncode.OutPutParam = OutPutParam
         FlashEncode.Inputfile = xDL
+        FlashEncode.CopyTo = CopyTo
         FlashEncode.Opacity = Me.Opacity
         FlashEncode.ProgressIndex = ProgressIndex
         FlashEncode.ExportParent = ExportParent

@@ -42,7 +42,7 @@ Public Class ExportTests
         Dialogs.WaitFor(Function() Not Busy())
         Browser.Dispose()
         frmCSWindow = Before
-        For Each f As String In {"archos", "wav", "convert"}
+        For Each f As String In {"archos", "wav", "convert", "psp"}
             If IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, f)) Then IO.Directory.Delete(IO.Path.Combine(Application.StartupPath, f), True)
         Next
     End Sub
@@ -144,6 +144,58 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub ExportingAVideoWhoseNumberedCopiesRunToTenNamesItsCopyEleven()
+        Dim folder As String = IO.Path.Combine(Application.StartupPath, "archos")
+        IO.Directory.CreateDirectory(folder)
+        Dim copies As String() = Enumerable.Range(-1, 12).Select(Function(n) IO.Path.Combine(folder, "Sunset_over_the_harbour" & If(n < 0, "", "(" & n & ")") & ".avi")).ToArray()
+        For Each f As String In copies
+            IO.File.WriteAllText(f, "an earlier export")
+        Next
+        ' Should the name search go round, the earlier copies are taken away after a while so the test ends.
+        Using unblock As New Threading.Timer(Sub() Array.ForEach(copies, AddressOf IO.File.Delete), Nothing, 15000, -1), answers As New Answering
+            Browser.PlayListItemMenu_Delete.Tag = 0
+            Browser.Menu_ExportVideo_Archos.PerformClick()
+            Assert.True(Dialogs.WaitFor(Function() Not Busy(), 60))
+        End Using
+        Assert.Equal(20.0, Seconds(IO.Path.Combine(folder, "Sunset_over_the_harbour(11).avi")), 0)
+    End Sub
+
+    <Fact>
+    Public Sub AnExportWhoseFolderCannotBeMadeSaysSoAndStops()
+        Dim blocker As String = IO.Path.Combine(Application.StartupPath, "archos")
+        IO.File.WriteAllText(blocker, "a file where the folder would go")
+        Try
+            Using answers As New Answering, boxes As New Dialogs
+                Browser.PlayListItemMenu_Delete.Tag = 0
+                Browser.Menu_ExportVideo_Archos.PerformClick()
+                Assert.Contains(boxes.Seen, Function(t) t.StartsWith("The export folder could not be created"))
+            End Using
+            Assert.False(Busy())
+        Finally
+            IO.File.Delete(blocker)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnsweringYesToExportStraightToAnAttachedPspPutsTheVideoAndItsThumbnailOnIt()
+        ' A PSP's memory card is a drive whose MP_ROOT\100MNV01 folder holds its videos.
+        Dim card As String = IO.Path.Combine(IO.Path.GetPathRoot(Application.StartupPath), "MP_ROOT", "100MNV01")
+        IO.Directory.CreateDirectory(card)
+        Try
+            Using answers As New Answering, boxes As New Dialogs(DialogResult.Yes)
+                Browser.PlayListItemMenu_Delete.Tag = 0
+                Browser.menu_exportvideo_psp_normal.PerformClick()
+                Assert.True(Dialogs.WaitFor(Function() Not Busy(), 60))
+                Assert.Contains(boxes.Seen, Function(t) t.StartsWith("A PSP or PSP Memorycard was found"))
+            End Using
+            Assert.Equal(20.0, Seconds(IO.Path.Combine(card, "M4V00001.MP4")), 0)
+            Assert.True(IO.File.Exists(IO.Path.Combine(card, "M4V00001.THM")))
+        Finally
+            IO.Directory.Delete(IO.Path.GetDirectoryName(card), True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExportingAPlaylistQueuesEveryVideoAndReportsEachDone()
         ' One video is saved already; the queue downloads the others.
         SaveButton(1).PerformClick()
@@ -156,6 +208,21 @@ Public Class ExportTests
         Dim files As String() = IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "wav", "Demo_mix"), "*.wav")
         Assert.Equal(count, files.Length)
         Assert.All(files, Sub(f) Assert.Equal(20.0, Seconds(f), 0))
+    End Sub
+
+    <Fact>
+    Public Sub AnEncoderThatCannotStartIsReportedForEachVideoAndTheQueueEnds()
+        Dim ffmpeg As String = IO.Path.Combine(Application.StartupPath, "ffmpeg.exe")
+        IO.File.Delete(ffmpeg)
+        Try
+            Dim count As Integer = Browser.PlayListArray.Count(Function(c) c.ChannelID > 0)
+            Using answers As New Answering, boxes As New Dialogs
+                RunQueue(Browser.Menu_ExportPlayList_WAV)
+                Assert.Equal(count, boxes.Seen.Where(Function(t) t.StartsWith("This file could not be exported")).Count())
+            End Using
+        Finally
+            Process.Start("ln", "-sf /usr/bin/ffmpeg """ & ffmpeg & """").WaitForExit()
+        End Try
     End Sub
 
     <Fact>
