@@ -429,7 +429,7 @@ Partial Public Class frmCS
         strOut = VB.Replace(strOut, "&#39;", "'")
 
         If strOut.Contains("[CDATA[") Then
-            strOut = VB.Mid(strOut, VB.InStr(strOut, "[CDATA[") + 8)
+            strOut = VB.Mid(strOut, VB.InStr(strOut, "[CDATA[") + 7)
             strOut = VB.Replace(strOut, "]]>", "")
         End If
 

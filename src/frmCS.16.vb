@@ -164,6 +164,8 @@ Partial Public Class frmCS
             PodCastProgressBar.Visible = True
             InetPodCasts.Execute("http://www.stream" & URLInsert & "hub.example/hubconnect/podcastguide.php?full=yes" & Tag, "POST", "", "")
         Catch
+            ' Handled as the error state is: the progress bar is hidden and the busy flag cleared.
+            ProcessPodCasts("")
         End Try
 
     End Sub

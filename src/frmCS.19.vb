@@ -92,7 +92,7 @@ Partial Public Class frmCS
                 ID = PodCastTrackArray(PodCastTrackView.SelectedItems(0).Tag).ChannelURL & "</url><id>" & PodCastArray(PodCastView.SelectedItems(0).Tag).ChannelID & "</id>"
                 'Comments on <track> by <podcast>
                 frmComment.Text = "Comments on " & PodCastTrackView.SelectedItems(0).Text & " by " & PodCastView.SelectedItems(0).Text
-                frmComment.WebBrowser1.Navigate("http://www.media" & mainmod.URLInsert & "portal.example/connect/comment.asp?rtype=podcasttracks&rid=" & ID & VoipURL)
+                frmComment.WebBrowser1.Navigate("http://www.media" & mainmod.URLInsert & "portal.example/connect/comment.asp?rtype=podcasttracks&rid=" & UrlEncode(ID) & VoipURL)
         End Select
         If ID.Length > 0 Then
             If QTI = True Then
@@ -161,7 +161,7 @@ Partial Public Class frmCS
                 If PodCastTrackArray(PodCastTrackView.SelectedItems(0).Tag).isLocal = True Then Exit Sub
                 ID = PodCastTrackArray(PodCastTrackView.SelectedItems(0).Tag).ChannelURL & "</url><id>" & PodCastArray(PodCastView.SelectedItems(0).Tag).ChannelID & "</id>"
                 frmRate.Text = "Rate " & PodCastTrackView.SelectedItems(0).Text & " of " & PodCastView.SelectedItems(0).Text
-                frmRate.WebBrowser1.Navigate("http://www.media" & mainmod.URLInsert & "portal.example/connect/rate.asp?rtype=podcasttracks&rid=" & ID & VoipURL)
+                frmRate.WebBrowser1.Navigate("http://www.media" & mainmod.URLInsert & "portal.example/connect/rate.asp?rtype=podcasttracks&rid=" & UrlEncode(ID) & VoipURL)
         End Select
         If ID.Length > 0 Then
             If QTI = True Then

@@ -61,7 +61,7 @@ Partial Public Class frmCS
                         ' ChannelID and the track's ChannelURL.
                         If Not PodCastTrackArray(CType(PodCastTrackView.SelectedItems(0).Tag, Integer)).isLocal Then
                             strMsg = PodCastTrackView.SelectedItems(0).Text & " of " & PodCastView.SelectedItems(0).Text
-                            strLink = "Check this link out for " & strMsg & ": http://www.sample" & URLInsert & "site.example/asp/default.asp?area=podcasts&id=" & CStr(PodCastArray(CType(PodCastView.SelectedItems(0).Tag, Integer)).ChannelID) & "&pctp=" & PodCastTrackArray(CType(PodCastTrackView.SelectedItems(0).Tag, Integer)).ChannelURL
+                            strLink = "Check this link out for " & strMsg & ": http://www.sample" & URLInsert & "site.example/asp/default.asp?area=podcasts&id=" & CStr(PodCastArray(CType(PodCastView.SelectedItems(0).Tag, Integer)).ChannelID) & "&pctp=" & UrlEncode(PodCastTrackArray(CType(PodCastTrackView.SelectedItems(0).Tag, Integer)).ChannelURL)
                         End If
                     End If
                 End If

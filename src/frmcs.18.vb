@@ -174,9 +174,11 @@ Partial Public Class frmCS
         'check to see if we already have the podcast
         If tPodCastURL.EndsWith(".tmd") Then
             'so no need to go through the list of podcasts
-            tFileData = File.ReadAllText(tPodCastURL)
-            tFileData = Replace(tFileData, "<subscribe>no</subscribe>", "<subscribe>yes</subscribe>")
-            File.WriteAllText(tPodCastURL, tFileData)
+            If SubScribe Then
+                tFileData = File.ReadAllText(tPodCastURL)
+                tFileData = Replace(tFileData, "<subscribe>no</subscribe>", "<subscribe>yes</subscribe>")
+                File.WriteAllText(tPodCastURL, tFileData)
+            End If
 
             ' Dropping ".tmd" gives the podcast's folder path, lowercased.
             PodCastFolderExists = Mid(tPodCastURL, 1, tPodCastURL.LastIndexOf("."))
@@ -200,6 +202,7 @@ Partial Public Class frmCS
             tURL = Mid(tFileData, tFileData.LastIndexOf("<podcasturl>") + 13, tFileData.LastIndexOf("</podcasturl>") - tFileData.LastIndexOf("<podcasturl>") - 12)
             If tURL.ToLower = tPodCastURL Then
                 PodCastFolderExists = Mid(nextfile, 1, nextfile.LastIndexOf("."))
+                If SubScribe Then File.WriteAllText(nextfile, Replace(tFileData, "<subscribe>no</subscribe>", "<subscribe>yes</subscribe>"))
                 Exit Function
             End If
         Next
@@ -487,6 +490,9 @@ RestartTimer:
 
         Select Case e.state
             Case 11 ' icError
+                ' A feed that fails is counted as checked for this pass, so the next one is tried.
+                SubScribersChecked(SubScribersChecked.GetUpperBound(0)) = CurrentSubscribeURL
+                ReDim Preserve SubScribersChecked(SubScribersChecked.GetUpperBound(0) + 1)
                 CheckNextSubscriberPodcast()
             Case 12 ' icResponseCompleted
                 With iNetSubscribedPodCasts
@@ -640,7 +646,7 @@ RestartTimer:
 
         Select Case e.state
             Case 12 ' icResponseCompleted
-                With iNetSubscribedPodCasts
+                With inetBadLink
                     tempstring = .GetChunk(1024, 0)
                     Do While Len(tempstring) > 0
                         strData = strData & tempstring
