@@ -107,7 +107,7 @@ Partial Module TvModule
                 Case "podcasts"
                     MyMediaLink = "Check this link out for " & ChannelName & ": http://www.stream" & _
                     URLInsert & "deck.example/asp/default.asp?area=podcasts&id=" & Mid(LastLinkStarted, LastLinkStarted.IndexOf("<id>") + 5, (LastLinkStarted.Length - (LastLinkStarted.IndexOf("<id>") + 5)) - 4) & _
-                    "&pctp=" & MyURL
+                    "&pctp=" & UrlEncode(MyURL)
                 Case "video"
                     MyMediaLink = "Check this link out for " & ChannelName & ": http://www.stream" & _
                     URLInsert & "deck.example/asp/default.asp?area=video&id=" & Mid(LastLinkStarted, LastLinkStarted.IndexOf("=") + 2)
@@ -164,7 +164,7 @@ Partial Module TvModule
                     Else
                         frmComment.Text = "Comments on " & frmTV.ChannelDescriptionLabel.Text & " by " & frmTV.ChannelNameLabel.Text
                     End If
-                    frmComment.WebBrowser1.Navigate("http://www.stream" & URLInsert & "deck.example/mboxconnect/comment.asp?rtype=podcasttracks&rid=" & MediaID & SVvars)
+                    frmComment.WebBrowser1.Navigate("http://www.stream" & URLInsert & "deck.example/mboxconnect/comment.asp?rtype=podcasttracks&rid=" & UrlEncode(MediaID) & SVvars)
             End Select
             frmComment.Show()
         End If
@@ -228,7 +228,7 @@ Partial Module TvModule
                     Else
                         frmRate.Text = "Rate " & frmTV.ChannelDescriptionLabel.Text & " of " & frmTV.ChannelNameLabel.Text
                     End If
-                    frmRate.WebBrowser1.Navigate("http://www.stream" & URLInsert & "deck.example/mboxconnect/rate.asp?rtype=podcasttracks&rid=" & MediaID & SVvars)
+                    frmRate.WebBrowser1.Navigate("http://www.stream" & URLInsert & "deck.example/mboxconnect/rate.asp?rtype=podcasttracks&rid=" & UrlEncode(MediaID) & SVvars)
             End Select
             frmRate.Show()
             If QTI Then

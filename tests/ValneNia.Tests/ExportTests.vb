@@ -213,7 +213,7 @@ Public Class ExportTests
     <Fact>
     Public Sub AnEncoderThatCannotStartIsReportedForEachVideoAndTheQueueEnds()
         Dim ffmpeg As String = IO.Path.Combine(Application.StartupPath, "ffmpeg.exe")
-        IO.File.Delete(ffmpeg)
+        IO.File.Move(ffmpeg, ffmpeg & ".away")
         Try
             Dim count As Integer = Browser.PlayListArray.Count(Function(c) c.ChannelID > 0)
             Using answers As New Answering, boxes As New Dialogs
@@ -221,7 +221,7 @@ Public Class ExportTests
                 Assert.Equal(count, boxes.Seen.Where(Function(t) t.StartsWith("This file could not be exported")).Count())
             End Using
         Finally
-            Process.Start("ln", "-sf /usr/bin/ffmpeg """ & ffmpeg & """").WaitForExit()
+            IO.File.Move(ffmpeg & ".away", ffmpeg)
         End Try
     End Sub
 
