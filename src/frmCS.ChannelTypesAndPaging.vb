@@ -128,24 +128,24 @@ Partial Public Class frmCS
         ' Cleared here whether or not the channel lists were loaded.
         isChannelTypesBusy = False
     End Sub
-    Private Sub PlayAllChannelsButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayRadioButton.MouseDown
+    Private Sub PlayRadioButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayRadioButton.MouseDown
         PlayRadioButton.ImageIndex = 1
     End Sub
 
-    Private Sub PlayAllChannelsButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayRadioButton.MouseUp
+    Private Sub PlayRadioButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayRadioButton.MouseUp
         PlayRadioButton.ImageIndex = 0
     End Sub
 
-    Private Sub PlayVideoButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlayVideoCodeButton.Click
+    Private Sub PlayVideoCodeButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlayVideoCodeButton.Click
         If VideoCodeSongView.Items.Count = 0 Then Exit Sub
         StartChannel()
     End Sub
 
-    Private Sub PlayVideoButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayVideoCodeButton.MouseDown
+    Private Sub PlayVideoCodeButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayVideoCodeButton.MouseDown
         PlayVideoCodeButton.ImageIndex = 1
     End Sub
 
-    Private Sub PlayVideoButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayVideoCodeButton.MouseUp
+    Private Sub PlayVideoCodeButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PlayVideoCodeButton.MouseUp
         PlayVideoCodeButton.ImageIndex = 0
     End Sub
 
@@ -186,21 +186,21 @@ Partial Public Class frmCS
     Private Sub NextFavouritesbutton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextFavouritesbutton.MouseUp
         NextFavouritesbutton.ImageIndex = 0
     End Sub
-    Private Sub PrevAllButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevRadioButton.Click
+    Private Sub PrevRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevRadioButton.Click
         FirstSearch = False
         BlockStartRadio -= 100
         If BlockStartRadio < 0 Then BlockStartRadio = 0
         CurrentRadioBlock.Text = (BlockStartRadio / 100) + 1
         RadioSearchButton.PerformClick()
     End Sub
-    Private Sub PrevAllButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevRadioButton.MouseDown
+    Private Sub PrevRadioButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevRadioButton.MouseDown
         PrevRadioButton.ImageIndex = 1
     End Sub
 
-    Private Sub PrevAllButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevRadioButton.MouseUp
+    Private Sub PrevRadioButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevRadioButton.MouseUp
         PrevRadioButton.ImageIndex = 0
     End Sub
-    Private Sub NextAllButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextRadioButton.Click
+    Private Sub NextRadioButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextRadioButton.Click
         FirstSearch = False
         BlockStartRadio += 100
 
@@ -208,7 +208,7 @@ Partial Public Class frmCS
         RadioSearchButton.PerformClick()
 
     End Sub
-    Private Sub PrevVideoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevVideoCodeButton.Click
+    Private Sub PrevVideoCodeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevVideoCodeButton.Click
         FirstSearch = False
         blockstartVid -= 100
         If blockstartVid < 0 Then blockstartVid = 0
@@ -219,7 +219,7 @@ Partial Public Class frmCS
         VideoSearchButton.Tag = "keeplastca"
         VideoSearchButton.PerformClick()
     End Sub
-    Private Sub NextVideoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextVideoCodeButton.Click
+    Private Sub NextVideoCodeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextVideoCodeButton.Click
         FirstSearch = False
         blockstartVid += 100
         CurrentVideoCodeBlock.Text = (blockstartVid / 100) + 1
@@ -238,7 +238,7 @@ Partial Public Class frmCS
         End If
         cBlnDragging = False
     End Sub
-    Private Sub ArtistView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeArtistView.Click
+    Private Sub VideoCodeArtistView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeArtistView.Click
         If VideoCodeArtistView.HotTracking = True Then
             ' URLInsert is spliced into the host name of the opened address.
             Dim newURL As String = ("http://www.sample" & URLInsert & "site.example")
@@ -248,28 +248,28 @@ Partial Public Class frmCS
         End If
     End Sub
 
-    Private Sub SongView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeSongView.Click
+    Private Sub VideoCodeSongView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeSongView.Click
         If VideoCodeSongView.HotTracking = True Then
             Dim newURL As String = ("http://www.sample" & URLInsert & "site.example")
             System.Diagnostics.Process.Start(newURL)
         End If
     End Sub
 
-    Private Sub SongView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeSongView.DoubleClick
+    Private Sub VideoCodeSongView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoCodeSongView.DoubleClick
         PlayVideoCodeButton.PerformClick()
     End Sub
-    Private Sub PrevVideoButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoCodeButton.MouseDown
+    Private Sub PrevVideoCodeButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoCodeButton.MouseDown
         PrevVideoCodeButton.ImageIndex = 1
     End Sub
 
-    Private Sub PrevVideoButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoCodeButton.MouseUp
+    Private Sub PrevVideoCodeButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoCodeButton.MouseUp
         PrevVideoCodeButton.ImageIndex = 0
     End Sub
-    Private Sub NextVideoButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoCodeButton.MouseDown
+    Private Sub NextVideoCodeButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoCodeButton.MouseDown
         NextVideoCodeButton.ImageIndex = 1
     End Sub
 
-    Private Sub NextVideoButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoCodeButton.MouseUp
+    Private Sub NextVideoCodeButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoCodeButton.MouseUp
         NextVideoCodeButton.ImageIndex = 0
     End Sub
     Private Sub Label5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label5.MouseMove
@@ -324,7 +324,7 @@ Partial Public Class frmCS
                 ProcessRadio(strData)
         End Select
     End Sub
-    Private Sub AllChannelsBlockLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioBlockLabel.Click
+    Private Sub RadioBlockLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioBlockLabel.Click
 
     End Sub
     ''' <summary>
@@ -365,7 +365,7 @@ Partial Public Class frmCS
         End Select
 
     End Sub
-    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CurrentTVBlock.TextChanged
+    Private Sub CurrentTVBlock_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CurrentTVBlock.TextChanged
 
     End Sub
     Private Sub InetVideoCodeArtists_StateChanged(ByVal sender As Object, ByVal e As AxInetCtlsObjects.DInetEvents_StateChangedEvent) Handles InetVideoCodeArtists.StateChanged

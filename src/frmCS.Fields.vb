@@ -1,5 +1,10 @@
 Imports ShockwaveFlashObjects
 Imports System.ComponentModel
+Imports System.Threading
+Imports System.Console
+Imports System.Drawing.Printing
+Imports System.Web
+Imports System.Runtime.InteropServices.Marshal
 Partial Public Class frmCS
     Inherits System.Windows.Forms.Form
 
@@ -105,5 +110,12 @@ Partial Public Class frmCS
         ' The base call must run on both paths so the form's own handle is released.
         MyBase.Dispose(disposing)
     End Sub
+
+#Region "Windows InetCtl Vars"
+#End Region
+
+#Region " Windows Form Designer generated code "
+
+#End Region
 
 End Class

@@ -116,7 +116,7 @@ Partial Public Class frmCS
         LoadTimer.Enabled = True
     End Sub
 
-    Private Sub AllChannels_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioView.DoubleClick
+    Private Sub RadioView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioView.DoubleClick
         PlayRadioButton.PerformClick()
     End Sub
 
@@ -124,7 +124,7 @@ Partial Public Class frmCS
         PlayVideoCodeButton.PerformClick()
     End Sub
 
-    Private Sub btnAddChannel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRadio.Click
+    Private Sub btnAddRadio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRadio.Click
         Dim up, response, userid, userpassword As String
         Dim i, ErrStatus As Integer
 
@@ -191,11 +191,11 @@ Partial Public Class frmCS
         LoadChannels(True)
     End Sub
 
-    Private Sub btnAddChannel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAddRadio.MouseDown
+    Private Sub btnAddRadio_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAddRadio.MouseDown
         btnAddRadio.ImageIndex = 1
     End Sub
 
-    Private Sub btnAddChannel_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAddRadio.MouseUp
+    Private Sub btnAddRadio_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnAddRadio.MouseUp
         btnAddRadio.ImageIndex = 0
     End Sub
 

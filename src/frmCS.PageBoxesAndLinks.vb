@@ -2,7 +2,7 @@ Partial Public Class frmCS
     Inherits System.Windows.Forms.Form
 #Region " The Rest "
 
-    Private Sub PlayAllChannelsButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayRadioButton.Click
+    Private Sub PlayRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayRadioButton.Click
         If RadioView.Items.Count = 0 Then Return
         StartChannel()
     End Sub
@@ -34,7 +34,7 @@ Partial Public Class frmCS
         End Select
     End Sub
 
-    Private Sub CurrentAllChannelsBlock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CurrentRadioBlock.KeyPress
+    Private Sub CurrentRadioBlock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CurrentRadioBlock.KeyPress
         Select Case e.KeyChar
             Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", Chr(Keys.Back)
             Case Chr(Keys.Enter)
@@ -56,7 +56,7 @@ Partial Public Class frmCS
         End Select
     End Sub
 
-    Private Sub CurrentVideoBlock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CurrentVideoCodeBlock.KeyPress
+    Private Sub CurrentVideoCodeBlock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CurrentVideoCodeBlock.KeyPress
         Select Case e.KeyChar
             Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", Chr(Keys.Back)
             Case Chr(Keys.Enter)

@@ -239,11 +239,11 @@ Partial Public Class frmCS
         End If
     End Function
 
-    Private Sub SavePodCastButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DeletePodCastButton.MouseDown
+    Private Sub DeletePodCastButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DeletePodCastButton.MouseDown
         DeletePodCastButton.ImageIndex = 1
     End Sub
 
-    Private Sub SavePodCastButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DeletePodCastButton.MouseUp
+    Private Sub DeletePodCastButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DeletePodCastButton.MouseUp
         DeletePodCastButton.ImageIndex = 0
     End Sub
     ''' <summary>
@@ -270,10 +270,10 @@ Partial Public Class frmCS
             IsSavedPodCastFolderEmpty = True
         End If
     End Function
-    Private Sub DeletePodCastButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SubscribePodCastButton.MouseDown
+    Private Sub SubscribePodCastButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SubscribePodCastButton.MouseDown
         SubscribePodCastButton.ImageIndex = 1
     End Sub
-    Private Sub DeletePodCastButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SubscribePodCastButton.MouseUp
+    Private Sub SubscribePodCastButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SubscribePodCastButton.MouseUp
         SubscribePodCastButton.ImageIndex = 0
     End Sub
     Private Sub NextFeaturedArtistButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextFeaturedArtistButton.Click

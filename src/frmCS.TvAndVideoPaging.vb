@@ -306,11 +306,11 @@ Partial Public Class frmCS
         If VideoSearchBox.Text = "Enter your search criteria here" Then VideoSearchBox.Clear()
     End Sub
 
-    Private Sub AdultKeywords_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles VideoSearchBox.KeyUp
+    Private Sub VideoSearchBox_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles VideoSearchBox.KeyUp
         If e.KeyCode = System.Windows.Forms.Keys.Enter Then VideoSearchButton.PerformClick()
     End Sub
 
-    Private Sub NextVideoButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextVideoButton.Click
+    Private Sub NextVideoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextVideoButton.Click
 
         If BlockStartvideo >= CInt(Mid(MyCurrentVideoBlockLabel.Text, 3)) Then Exit Sub
 
@@ -335,7 +335,7 @@ Partial Public Class frmCS
 
     End Sub
 
-    Private Sub PrevVideoButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevVideoButton.Click
+    Private Sub PrevVideoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevVideoButton.Click
         If PlayListInSearch Then
             If CInt(MyCurrentVideoBlock.Text) <= 1 Then Exit Sub
             MyCurrentVideoBlock.Text = CInt(MyCurrentVideoBlock.Text) - 1
@@ -405,18 +405,18 @@ Partial Public Class frmCS
     Private Sub CurrentAdultVideoBlock_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CurrentAdultVideoBlock.TextChanged
     End Sub
 
-    Private Sub PrevVideoButton_MouseDown1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoButton.MouseDown
+    Private Sub PrevVideoButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoButton.MouseDown
         PrevVideoButton.ImageIndex = 1
     End Sub
 
-    Private Sub PrevVideoButton_MouseUp1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoButton.MouseUp
+    Private Sub PrevVideoButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PrevVideoButton.MouseUp
         PrevVideoButton.ImageIndex = 0
     End Sub
-    Private Sub NextVideoButton_MouseDown1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoButton.MouseDown
+    Private Sub NextVideoButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoButton.MouseDown
         NextVideoButton.ImageIndex = 1
     End Sub
 
-    Private Sub NextVideoButton_MouseUp1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoButton.MouseUp
+    Private Sub NextVideoButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NextVideoButton.MouseUp
         NextVideoButton.ImageIndex = 0
     End Sub
 

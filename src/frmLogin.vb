@@ -50,7 +50,7 @@ Public Class frmLogin
             Me.Close()
         End If
     End Sub
-    Private Sub txtUserName_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEmail.KeyUp
+    Private Sub txtEmail_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEmail.KeyUp
         If e.KeyCode = Keys.Enter Then
             btnSignIn.PerformClick()
         End If
