@@ -85,7 +85,7 @@ Partial Public Class frmCS
         LoadVideoCodeArtists("z")
     End Sub
     Private Sub DeleteChannelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteChannelButton.Click
-        Dim mp3s As String
+        Dim strURL As String
         Dim index As Integer = 0
         If Me.ChannelsByName.Items.Count = 0 Then Return
         If Me.ChannelsByName.SelectedItems.Count = 0 Then Return
@@ -97,16 +97,16 @@ Partial Public Class frmCS
         If _UserPWd Is Nothing Then _UserPWd = ""
         If _UserId.Length = 0 Or _UserPWd.Length = 0 Then
             If MsgBox("You need to have a free account before you can delete a channel to your favourites, do you want to create an account first?", MsgBoxStyle.YesNo, TVName) = MsgBoxResult.No Then Return
-            Dim a123 As New frmJalsaRelAccount
-            a123.ShowDialog()
-            a123.Dispose()
+            Dim MyDialog As New frmJalsaRelAccount
+            MyDialog.ShowDialog()
+            MyDialog.Dispose()
             Exit Sub
         End If
-        mp3s = "http://www.sample" & URLInsert & "tv.example/mboxconnect/deletechannel.asp?id=" & _UserId & "&p=" & _UserPWd
-        mp3s = mp3s & "&cid=" & Channels(CLng(Me.ChannelsByName.SelectedItems(0).Tag)).ChannelID.ToString
+        strURL = "http://www.sample" & URLInsert & "tv.example/mboxconnect/deletechannel.asp?id=" & _UserId & "&p=" & _UserPWd
+        strURL = strURL & "&cid=" & Channels(CLng(Me.ChannelsByName.SelectedItems(0).Tag)).ChannelID.ToString
         Dim temp As String = ""
         Try
-            temp = CStr(InetRadio.OpenURL(mp3s, index))
+            temp = CStr(InetRadio.OpenURL(strURL, index))
         Catch
         End Try
         If InStr(LCase(temp), "<ok>") > 0 Then
