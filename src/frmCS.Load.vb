@@ -126,9 +126,9 @@ Partial Public Class frmCS
 
     Private Sub btnAddRadio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRadio.Click
         Dim up, response, userid, userpassword As String
-        Dim i, ErrStatus As Integer
+        Dim i, DataType As Integer
 
-        ErrStatus = 0
+        DataType = 0
 
         If RadioView.Items.Count = 0 Then Exit Sub
 
@@ -170,7 +170,7 @@ Partial Public Class frmCS
                         "id=" & userid & "&" & "p=" & userpassword
                     up = up & "&cid=" & RadioArray(CLng(RadioView.SelectedItems(i).Tag)).ChannelID
                     Try
-                        response = InetRadio.OpenURL(up, ErrStatus)
+                        response = InetRadio.OpenURL(up, DataType)
                     Catch
                         MsgBox("Could not add channel, please check your internet connection and try again")
                         Exit For

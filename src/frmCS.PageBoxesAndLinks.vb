@@ -86,7 +86,7 @@ Partial Public Class frmCS
     End Sub
     Private Sub DeleteChannelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteChannelButton.Click
         Dim strURL As String
-        Dim index As Integer = 0
+        Dim DataType As Integer = 0
         If Me.ChannelsByName.Items.Count = 0 Then Return
         If Me.ChannelsByName.SelectedItems.Count = 0 Then Return
         If IsNumeric(Me.ChannelsByName.SelectedItems(0).Tag) = False Then Return
@@ -106,7 +106,7 @@ Partial Public Class frmCS
         strURL = strURL & "&cid=" & Channels(CLng(Me.ChannelsByName.SelectedItems(0).Tag)).ChannelID.ToString
         Dim temp As String = ""
         Try
-            temp = CStr(InetRadio.OpenURL(strURL, index))
+            temp = CStr(InetRadio.OpenURL(strURL, DataType))
         Catch
         End Try
         If InStr(LCase(temp), "<ok>") > 0 Then
