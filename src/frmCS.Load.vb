@@ -228,7 +228,7 @@ Partial Public Class frmCS
 
                 For j = 0 To Styles.GetUpperBound(0) - 1
                     If Styles(j).CategoryRef = CLng(ChannelType.SelectedValue) Then
-                        li.Add(New ListBoxRecord(Styles(j).StyleName, CStr(Styles(j).StyleID)))
+                        li.Add(New ListBoxRecord(Styles(j).StyleName, Styles(j).StyleID))
                     End If
                 Next
                 ChannelStyle.DataSource = li
