@@ -4,30 +4,30 @@ Partial Public Class frmCS
     Inherits System.Windows.Forms.Form
 
     Private Sub btnVideoCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVideoCode.Click
-        Dim objvider As New frmVideoCode
+        Dim objVideoCode As New frmVideoCode
         If VideoCodeSongView.SelectedItems.Count = 0 Then Exit Sub
 
-        objvider.AutoStartBox.Text = "<embed src='http://www.channelhub.example/pgs/code.asp?id="
-        objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & (Vids(CInt(VideoCodeSongView.SelectedItems(0).Tag.ToString())).ChannelID.ToString)
-        objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & "' type='application/x-mplayer2' width='300' height='"
+        objVideoCode.AutoStartBox.Text = "<embed src='http://www.channelhub.example/pgs/code.asp?id="
+        objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & (Vids(CInt(VideoCodeSongView.SelectedItems(0).Tag.ToString())).ChannelID.ToString)
+        objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & "' type='application/x-mplayer2' width='300' height='"
         If Vids(CInt(VideoCodeSongView.SelectedItems(0).Tag.ToString())).ChannelAudioOnly = 1 Then
-            objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & "45"
+            objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & "45"
         Else
-            objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & "300"
+            objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & "300"
         End If
-        objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & "' ShowControls='1' ShowStatusBar='0' loop='true' EnableContextMenu='0'"
-        objvider.NoAutoStartBox.Text = objvider.AutoStartBox.Text
-        objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & "autostart='true'"
-        objvider.NoAutoStartBox.Text = objvider.NoAutoStartBox.Text & "autostart='false'"
-        objvider.AutoStartBox.Text = objvider.AutoStartBox.Text & " DisplaySize='0' pluginspage='http://www.microsoft.com/Windows/Downloads/Contents/Products/MediaPlayer/'></embed><div style=""font:Verdana; font-size: 8px; background-color:#000fff; width:300px; text-align:center;""><b><a target=""_blank"" href=""http://www.channelhub.example/pgs/f1.asp""><font color=""#FFFFFF"" face=""Arial"">TV/Radio/Video's and more!</font></a></b></div><br>"
-        objvider.NoAutoStartBox.Text = objvider.NoAutoStartBox.Text & " DisplaySize='0' pluginspage='http://www.microsoft.com/Windows/Downloads/Contents/Products/MediaPlayer/'></embed><div style=""font:Verdana; font-size: 8px; background-color:#000fff; width:300px; text-align:center;""><b><a target=""_blank"" href=""http://www.channelhub.example/pgs/f1.asp""><font color=""#FFFFFF"" face=""Arial"">TV/Radio/Video's and more!</font></a></b></div><br>"
-        objvider.Text = objvider.Text & " for " & VideoCodeSongView.SelectedItems(0).Text
+        objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & "' ShowControls='1' ShowStatusBar='0' loop='true' EnableContextMenu='0'"
+        objVideoCode.NoAutoStartBox.Text = objVideoCode.AutoStartBox.Text
+        objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & "autostart='true'"
+        objVideoCode.NoAutoStartBox.Text = objVideoCode.NoAutoStartBox.Text & "autostart='false'"
+        objVideoCode.AutoStartBox.Text = objVideoCode.AutoStartBox.Text & " DisplaySize='0' pluginspage='http://www.microsoft.com/Windows/Downloads/Contents/Products/MediaPlayer/'></embed><div style=""font:Verdana; font-size: 8px; background-color:#000fff; width:300px; text-align:center;""><b><a target=""_blank"" href=""http://www.channelhub.example/pgs/f1.asp""><font color=""#FFFFFF"" face=""Arial"">TV/Radio/Video's and more!</font></a></b></div><br>"
+        objVideoCode.NoAutoStartBox.Text = objVideoCode.NoAutoStartBox.Text & " DisplaySize='0' pluginspage='http://www.microsoft.com/Windows/Downloads/Contents/Products/MediaPlayer/'></embed><div style=""font:Verdana; font-size: 8px; background-color:#000fff; width:300px; text-align:center;""><b><a target=""_blank"" href=""http://www.channelhub.example/pgs/f1.asp""><font color=""#FFFFFF"" face=""Arial"">TV/Radio/Video's and more!</font></a></b></div><br>"
+        objVideoCode.Text = objVideoCode.Text & " for " & VideoCodeSongView.SelectedItems(0).Text
         If QTI Then
-            objvider.TopMost = frmTVQT.TopMost
+            objVideoCode.TopMost = frmTVQT.TopMost
         Else
-            objvider.TopMost = frmTV.TopMost
+            objVideoCode.TopMost = frmTV.TopMost
         End If
-        objvider.Show()
+        objVideoCode.Show()
     End Sub
 
     Private Sub btnVideoCode_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnVideoCode.MouseDown
@@ -100,7 +100,7 @@ Partial Public Class frmCS
     End Sub
 
     Private Sub BtnAddTV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddTV.Click
-        Dim xtext As String
+        Dim myurl As String
         Dim x As Integer
         Dim Page As Integer = 0
         Dim data As String
@@ -142,11 +142,11 @@ Partial Public Class frmCS
             LoadingProgress.Value = x
             data = ""
             If TVArray(CLng(TVView.SelectedItems(x).Tag)).ChannelID > 0 Then
-                xtext = "http://www.crimson" & URLInsert & "crate.example/mboxconnect/addfavourite.asp?id=" & mylogin & "&p=" & mypassword
-                xtext = xtext & "&cid=" & TVArray(CLng(TVView.SelectedItems(x).Tag)).ChannelID
+                myurl = "http://www.crimson" & URLInsert & "crate.example/mboxconnect/addfavourite.asp?id=" & mylogin & "&p=" & mypassword
+                myurl = myurl & "&cid=" & TVArray(CLng(TVView.SelectedItems(x).Tag)).ChannelID
 
                 Try
-                    data = InetTV.OpenURL(xtext, Page)
+                    data = InetTV.OpenURL(myurl, Page)
                 Catch exp As Exception
 
                     MsgBox("Could not add channel, please check your internet connection and try again")

@@ -12,7 +12,7 @@ Partial Public Class frmCS
         Dim FirstRow As Integer = 0
         Dim TempQuery As String
 
-        Dim NewGroup As Boolean
+        Dim GroupFound As Boolean
         Dim FoundCitation As Integer
         If WebData IsNot Nothing Then
             If WebData.Contains("<count>") Then
@@ -60,15 +60,15 @@ Partial Public Class frmCS
 
                             FeaturedArtistView.Items.Add(Mid(TempQuery, 3, InStr(TempQuery, Chr(1)) - 3))
 
-                            NewGroup = False
+                            GroupFound = False
                             For FoundCitation = 0 To FeaturedArtistView.Groups.Count - 1
                                 If FeaturedArtistView.Groups(FoundCitation).Header = MyCitation Then
-                                    NewGroup = True
+                                    GroupFound = True
                                     Exit For
                                 End If
                             Next
 
-                            If NewGroup = False Then
+                            If GroupFound = False Then
 
 
                                 FeaturedArtistView.Groups.Add(MyCitation, MyCitation)

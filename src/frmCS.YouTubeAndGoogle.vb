@@ -223,10 +223,10 @@ Partial Public Class frmCS
 
             Dim D2 As LinkLabel
             Looper = 1
-            Dim OldTagPOO(10) As String
-            Dim thisTagPOO As String
-            Dim TagPOOI As Integer
-            Dim boolooper As Boolean
+            Dim ShownTags(10) As String
+            Dim RandomTag As String
+            Dim ShownTagIndex As Integer
+            Dim AlreadyShown As Boolean
             ' Seeds Rnd from the timer, so repeated searches show different suggestions.
             Randomize()
             Do While Looper < 6 AndAlso Looper <= UBound(FoundTags, 1) + 1
@@ -239,25 +239,25 @@ Partial Public Class frmCS
 
                     .Visible = True
                     .AutoSize = True
-                    ' With more than six tags, five are chosen at random. OldTagPOO holds the ones
+                    ' With more than six tags, five are chosen at random. ShownTags holds the ones
                     ' already shown, so none is shown twice.
                     If UBound(FoundTags, 1) > 5 Then
-                        boolooper = True
-                        thisTagPOO = ""
-                        Do While boolooper
+                        AlreadyShown = True
+                        RandomTag = ""
+                        Do While AlreadyShown
                             ' Int(UBound * Rnd()) ranges from 0 to UBound - 1. There are at least
                             ' six distinct tags to choose from, so the retry loop always finds an
                             ' unused one.
-                            thisTagPOO = FoundTags(Int(UBound(FoundTags, 1) * Rnd()))
-                            boolooper = False
-                            For TagPOOI = 0 To 10
-                                If OldTagPOO(TagPOOI) = thisTagPOO Then
-                                    boolooper = True
+                            RandomTag = FoundTags(Int(UBound(FoundTags, 1) * Rnd()))
+                            AlreadyShown = False
+                            For ShownTagIndex = 0 To 10
+                                If ShownTags(ShownTagIndex) = RandomTag Then
+                                    AlreadyShown = True
                                 End If
-                            Next TagPOOI
+                            Next ShownTagIndex
                         Loop
-                        .Text = thisTagPOO
-                        OldTagPOO(Looper) = .Text
+                        .Text = RandomTag
+                        ShownTags(Looper) = .Text
                     Else
                         .Text = FoundTags(Looper - 1)
                     End If
@@ -285,14 +285,14 @@ Partial Public Class frmCS
             isVideoBusy_Youtube = False
 
             ' If the feed carries no total, "99" is used, which shows 11 pages.
-            Dim PagePosition As String = "99" 'So if we see this at end ("<openSearch:totalResults>"), we'll know something else has gone wrong.
+            Dim TotalResults As String = "99" 'So if we see this at end ("<openSearch:totalResults>"), we'll know something else has gone wrong.
             If InStr(WebDataOld, "<openSearch:totalResults>") > 0 Then
-                PagePosition = Mid(WebDataOld, InStr(WebDataOld, "<openSearch:totalResults>") + 25)
-                PagePosition = Mid(PagePosition, 1, InStr(PagePosition, "<") - 1)
+                TotalResults = Mid(WebDataOld, InStr(WebDataOld, "<openSearch:totalResults>") + 25)
+                TotalResults = Mid(TotalResults, 1, InStr(TotalResults, "<") - 1)
             End If
             ' Thousands separators are removed before the implicit conversion to Long. Example:
             ' "1,234" becomes 1234.
-            Dim nr As Long = Replace(PagePosition, ",", "")
+            Dim nr As Long = Replace(TotalResults, ",", "")
             MyCurrentVideoBlock.Text = BlockStartvideo
 
             ' The count is clamped to 9..990, so the page count (nr + 8) \ 9 stays between 1 and 110.
