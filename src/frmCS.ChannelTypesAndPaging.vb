@@ -232,7 +232,7 @@ Partial Public Class frmCS
         cBlnDragging = True
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             ReleaseCapture()
-            Dim Result As Long = SendMessage(Me.Handle.ToInt32, 161, 2, 0)
+            Dim Result As Long = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
             Me.Refresh()
 
         End If
@@ -277,7 +277,7 @@ Partial Public Class frmCS
         cBlnDragging = True
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             ReleaseCapture()
-            Dim Result As Long = SendMessage(Me.Handle.ToInt32, 161, 2, 0)
+            Dim Result As Long = SendMessage(Me.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
 
         End If
         cBlnDragging = False

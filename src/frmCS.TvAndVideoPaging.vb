@@ -192,7 +192,7 @@ Partial Public Class frmCS
         Dim chunk As Object
         Dim PageData As String = ""
         Select Case e.state
-            Case 10, 11
+            Case InetCtlsObjects.StateConstants.icDisconnected, InetCtlsObjects.StateConstants.icError
                 Select Case sender.tag
                     Case "youtube"
                         If isvideoProcessing_YouTube Then
@@ -231,7 +231,7 @@ Partial Public Class frmCS
                             IsVideoProcessing_MySpace = False
                         End If
                 End Select
-            Case 12 'data fully downloaded
+            Case InetCtlsObjects.StateConstants.icResponseCompleted 'data fully downloaded
                 chunk = sender.GetChunk(1024, 0)
                 System.Windows.Forms.Application.DoEvents()
                 Do While Len(chunk) > 0
