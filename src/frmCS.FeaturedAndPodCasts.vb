@@ -13,10 +13,10 @@ Partial Public Class frmCS
 
         Select Case e.state
 
-            Case 11 'error in web communication
+            Case InetCtlsObjects.StateConstants.icError 'error in web communication
                 ProcessFeaturedArtists("")
 
-            Case 12 '+ 12:get data completed
+            Case InetCtlsObjects.StateConstants.icResponseCompleted '+ 12:get data completed
                 Chunk = InetFeaturedArtist.GetChunk(1024, 0)  'set chunk size to your buffer size. 0 is a byte forth param here
                 While Len(Chunk) > 0
                     Webdata = Webdata & Chunk
@@ -44,10 +44,10 @@ Partial Public Class frmCS
 
         Select Case e.state
 
-            Case 11 'error in web communication
+            Case InetCtlsObjects.StateConstants.icError 'error in web communication
                 processFeaturedSongs("")
 
-            Case 12 '+ 12:get data completed
+            Case InetCtlsObjects.StateConstants.icResponseCompleted '+ 12:get data completed
                 Chunk = InetFeaturedSongs.GetChunk(1024, 0)  'set chunk size to your buffer size. 0 is a byte forth param here
                 While Len(Chunk) > 0
                     Webdata = Webdata & Chunk
@@ -446,12 +446,12 @@ Partial Public Class frmCS
 
         Select Case e.state
 
-            Case 11 'error in web communication
+            Case InetCtlsObjects.StateConstants.icError 'error in web communication
                 ' An error still runs ProcessPodCasts with an empty string, which hides the
                 ' progress bar and clears the busy flag.
                 ProcessPodCasts("")
 
-            Case 12 '+ 12:get data completed
+            Case InetCtlsObjects.StateConstants.icResponseCompleted '+ 12:get data completed
                 Chunk = InetPodCasts.GetChunk(1024, 0)  'set chunk size to your buffer size. 0 is a byte forth param here
                 While Len(Chunk) > 0
                     Webdata = Webdata & Chunk
@@ -514,9 +514,9 @@ Partial Public Class frmCS
 
         Select Case e.state
 
-            Case 11 'error in web communication
+            Case InetCtlsObjects.StateConstants.icError 'error in web communication
                 ProcessPodCastTracks("")
-            Case 12 '+ 12:get data completed
+            Case InetCtlsObjects.StateConstants.icResponseCompleted '+ 12:get data completed
                 Chunk = InetPodCastTracks.GetChunk(1024, 0)  'set chunk size to your buffer size. 0 is a byte forth param here
                 While Len(Chunk) > 0
                     Webdata = Webdata & Chunk

@@ -489,12 +489,12 @@ RestartTimer:
         Dim tflash As frmSaveFlash
 
         Select Case e.state
-            Case 11 ' icError
+            Case InetCtlsObjects.StateConstants.icError
                 ' A feed that fails is counted as checked for this pass, so the next one is tried.
                 SubScribersChecked(SubScribersChecked.GetUpperBound(0)) = CurrentSubscribeURL
                 ReDim Preserve SubScribersChecked(SubScribersChecked.GetUpperBound(0) + 1)
                 CheckNextSubscriberPodcast()
-            Case 12 ' icResponseCompleted
+            Case InetCtlsObjects.StateConstants.icResponseCompleted
                 With iNetSubscribedPodCasts
                     ' The response is read in 1024-character chunks until an empty chunk comes
                     ' back.
@@ -645,7 +645,7 @@ RestartTimer:
         Dim strData As String = ""
 
         Select Case e.state
-            Case 12 ' icResponseCompleted
+            Case InetCtlsObjects.StateConstants.icResponseCompleted
                 With inetBadLink
                     tempstring = .GetChunk(1024, 0)
                     Do While Len(tempstring) > 0
