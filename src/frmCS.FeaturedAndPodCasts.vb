@@ -141,13 +141,13 @@ Partial Public Class frmCS
             Exit Sub
         End If
 
-        Dim Tag As String = ""
+        Dim SearchString As String = ""
         ' A search term sends "kw". An empty box asks for the featured list with "ft=1", which
         ' ProcessPodCasts checks in the request URL.
         If PodcastSearchBox.Text.Length > 0 Then
-            Tag = Tag & "&kw=" & UrlEncode(PodcastSearchBox.Text.ToString)
+            SearchString = SearchString & "&kw=" & UrlEncode(PodcastSearchBox.Text.ToString)
         Else
-            Tag = Tag & "&ft=1"
+            SearchString = SearchString & "&ft=1"
         End If
 
 
@@ -158,11 +158,11 @@ Partial Public Class frmCS
         End If
         FirstSearch = True
         If BlockStartPodCast > 0 Then
-            Tag = Tag & "&start=" & BlockStartPodCast
+            SearchString = SearchString & "&start=" & BlockStartPodCast
         End If
         Try
             PodCastProgressBar.Visible = True
-            InetPodCasts.Execute("http://www.stream" & URLInsert & "hub.example/hubconnect/podcastguide.php?full=yes" & Tag, "POST", "", "")
+            InetPodCasts.Execute("http://www.stream" & URLInsert & "hub.example/hubconnect/podcastguide.php?full=yes" & SearchString, "POST", "", "")
         Catch
             ' Handled as the error state is: the progress bar is hidden and the busy flag cleared.
             ProcessPodCasts("")
@@ -176,22 +176,22 @@ Partial Public Class frmCS
     Private Sub ProcessPodCasts(ByVal WebData As String)
 
         Dim i As Integer = 0
-        Dim Code As String
-        Dim VidLookUp As String
-        Dim ImageField As String
+        Dim ResultCount As String
+        Dim PodCastRecord As String
+        Dim FieldCode As String
 
         If Not WebData Is Nothing Then
             ' Contains is case-sensitive, so the count is only read when the tag is lower case.
             If WebData.Contains("<count>") Then
-                Code = Mid(WebData, InStr(LCase(WebData), "<count>") + 7, InStr(LCase(WebData), "</count>") - InStr(LCase(WebData), "<count>") - 7)
-                If Code = "0" Then
+                ResultCount = Mid(WebData, InStr(LCase(WebData), "<count>") + 7, InStr(LCase(WebData), "</count>") - InStr(LCase(WebData), "<count>") - 7)
+                If ResultCount = "0" Then
                     MyCurrentPodCastBlock.Text = "1"
                     MyCurrentPodCastBlockLabel.Text = " / 1"
                 Else
                     ' Pages hold 100 results. Example: start 200 shows page 3, and a count of 250
                     ' gives " / 3".
                     MyCurrentPodCastBlock.Text = (BlockStartPodCast / 100) + 1
-                    MyCurrentPodCastBlockLabel.Text = " / " & Math.Ceiling(CType(Code, Long) / 100)
+                    MyCurrentPodCastBlockLabel.Text = " / " & Math.Ceiling(CType(ResultCount, Long) / 100)
                 End If
             End If
         End If
@@ -222,7 +222,7 @@ Partial Public Class frmCS
                 ' the Chr(1) of the "ff" marker, so the last field still has a Chr(1) terminator
                 ' for the loop below. Example: with "00" at 10 and "ff" at 30, it takes 17
                 ' characters, positions 14 through 30.
-                VidLookUp = Mid(WebData, InStr(LCase(WebData), Chr(1) & "00", CompareMethod.Binary) + 4, InStr(LCase(WebData), Chr(1) & "ff", CompareMethod.Binary) - InStr(LCase(WebData), Chr(1) & "00", CompareMethod.Binary) - 3)
+                PodCastRecord = Mid(WebData, InStr(LCase(WebData), Chr(1) & "00", CompareMethod.Binary) + 4, InStr(LCase(WebData), Chr(1) & "ff", CompareMethod.Binary) - InStr(LCase(WebData), Chr(1) & "00", CompareMethod.Binary) - 3)
                 WebData = Mid(WebData, InStr(LCase(WebData), Chr(1) & "ff", CompareMethod.Binary) + 3)
 
                 ' Fields are reset first so ChannelDescription and LinkURL are never Nothing,
@@ -237,25 +237,25 @@ Partial Public Class frmCS
 
                 ' Each field is a two-character code, then its value, then Chr(1). Unknown codes
                 ' are skipped but still consumed.
-                While Len(VidLookUp) > 0
+                While Len(PodCastRecord) > 0
                     '01 ID
                     '02 URL
                     '03 Name
                     '04 Description
                     '09 Linkurl
-                    ImageField = Mid(VidLookUp, 1, 2)
-                    If ImageField = "01" Then
-                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelID = CType(Mid(VidLookUp, 3, InStr(VidLookUp, Chr(1), CompareMethod.Binary) - 3), Long)
-                    ElseIf ImageField = "02" Then
-                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelURL = Mid(VidLookUp, 3, InStr(VidLookUp, Chr(1), CompareMethod.Binary) - 3)
-                    ElseIf ImageField = "03" Then
-                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelName = Mid(VidLookUp, 3, InStr(VidLookUp, Chr(1), CompareMethod.Binary) - 3)
-                    ElseIf ImageField = "04" Then
-                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelDescription = Mid(VidLookUp, 3, InStr(VidLookUp, Chr(1), CompareMethod.Binary) - 3)
-                    ElseIf ImageField = "09" Then
-                        PodCastArray(PodCastArray.GetUpperBound(0)).LinkURL = Mid(VidLookUp, 3, InStr(VidLookUp, Chr(1), CompareMethod.Binary) - 3)
+                    FieldCode = Mid(PodCastRecord, 1, 2)
+                    If FieldCode = "01" Then
+                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelID = CType(Mid(PodCastRecord, 3, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) - 3), Long)
+                    ElseIf FieldCode = "02" Then
+                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelURL = Mid(PodCastRecord, 3, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) - 3)
+                    ElseIf FieldCode = "03" Then
+                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelName = Mid(PodCastRecord, 3, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) - 3)
+                    ElseIf FieldCode = "04" Then
+                        PodCastArray(PodCastArray.GetUpperBound(0)).ChannelDescription = Mid(PodCastRecord, 3, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) - 3)
+                    ElseIf FieldCode = "09" Then
+                        PodCastArray(PodCastArray.GetUpperBound(0)).LinkURL = Mid(PodCastRecord, 3, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) - 3)
                     End If
-                    VidLookUp = Mid(VidLookUp, InStr(VidLookUp, Chr(1), CompareMethod.Binary) + 1)
+                    PodCastRecord = Mid(PodCastRecord, InStr(PodCastRecord, Chr(1), CompareMethod.Binary) + 1)
                 End While
 
                 ' A record without a "02" field would leave ChannelURL as Nothing. It becomes an
