@@ -458,10 +458,10 @@ Partial Public Class frmCS
         Dim Finished As Boolean = False
 
         Select Case e.state
-            Case 11
+            Case InetCtlsObjects.StateConstants.icError
 
 
-            Case 12
+            Case InetCtlsObjects.StateConstants.icResponseCompleted
 
 
 

@@ -41,9 +41,9 @@ Partial Public Class frmCS
         Response = "" : PlayListPath = "" : FoundPath = False
         With InetSharedPlayList
             Select Case e.state
-                Case 11
+                Case InetCtlsObjects.StateConstants.icError
                     MsgBox("This playlist could not be loaded." & vbNewLine & "Please check your settings and try again")
-                Case 12
+                Case InetCtlsObjects.StateConstants.icResponseCompleted
                     Chunk = .GetChunk(1024)
                     While Len(Chunk) > 0
                         Response &= Chunk
