@@ -24,7 +24,7 @@ Partial Public Class frmCS
                     CurrentAdultVideoBlock.Text = "1"
                     AdultVideoBlockLabel.Text = " / 1"
                 Else
-                    CurrentAdultVideoBlock.Text = CStr((CDbl(BlockStartAdultVideo) / 100) + 1)
+                    CurrentAdultVideoBlock.Text = CStr((BlockStartAdultVideo / 100) + 1)
                     AdultVideoBlockLabel.Text = " / " & CStr(Math.Ceiling(CLng(sTemp) / 100))
                 End If
 

@@ -126,9 +126,9 @@ Partial Public Class frmCS
             If Content_Base_MetaCafeItems >= Content_Base_YouTubeItems And Content_Base_MetaCafeItems >= Content_Base_GoogleItems And Content_Base_MetaCafeItems >= Content_Base_MySpaceItems Then ContentArraySource = 2 : GoTo ContentWasFound
             ContentArraySource = 3
 ContentWasFound:
-            If CBool(VideoSearchArray(ContentArraySource, Content_SortOrder(ContentArraySource)).ChannelID < 0) AndAlso ContentArraySource > 0 Then ContentArraySource = 0
+            If VideoSearchArray(ContentArraySource, Content_SortOrder(ContentArraySource)).ChannelID < 0 AndAlso ContentArraySource > 0 Then ContentArraySource = 0
             VideoArray(cnt) = VideoSearchArray(ContentArraySource, Content_SortOrder(ContentArraySource))
-            If CBool(VideoSearchArray(ContentArraySource, Content_SortOrder(ContentArraySource)).ChannelID < 0) Then Exit For
+            If VideoSearchArray(ContentArraySource, Content_SortOrder(ContentArraySource)).ChannelID < 0 Then Exit For
             Select Case ContentArraySource
                 Case 0
                     Content_Base_YouTubeItems = Content_Base_YouTubeItems - 1

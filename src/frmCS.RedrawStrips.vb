@@ -331,7 +331,7 @@ Partial Public Class frmCS
         ' GetTempFileName creates an empty file in the system temp folder, and only its name is
         ' reused here. Mid is 1-based and LastIndexOf is 0-based, so +2 starts just after the last
         ' separator. "C:\T\tmpA1.tmp" gives "tmpA1.tmp".
-        TempFilename = Mid(TempFilename, CInt(TempFilename.LastIndexOf(Path.DirectorySeparatorChar) + 2))
+        TempFilename = Mid(TempFilename, TempFilename.LastIndexOf(Path.DirectorySeparatorChar) + 2)
         ' Keeps the part before the last dot, so "tmpA1.tmp" becomes "tmpA1".
         TempFilename = Mid(TempFilename, 1, TempFilename.LastIndexOf("."))
 
