@@ -110,8 +110,8 @@ Partial Public Class frmCS
                 p = PlayListPanel.Controls.Find("PlayList_" & X - 1, False)
 
                 ' create new playlist thumbnail label 
-                Dim NewlabeL_0 As New Label()
-                With NewlabeL_0
+                Dim newPlayListItem As New Label()
+                With newPlayListItem
                     .Parent = PlayListPanel
 
                     ' position
@@ -146,7 +146,7 @@ Partial Public Class frmCS
                         End If
 
                         ' tooltip
-                        PlayItemToolTip.SetToolTip(NewlabeL_0, PlayListArray(X).ChannelName)
+                        PlayItemToolTip.SetToolTip(newPlayListItem, PlayListArray(X).ChannelName)
                     Else
                         .Tag = -1
                     End If
@@ -173,8 +173,8 @@ Partial Public Class frmCS
 
                 ' create new playlist text label
                 p = PlayListPanel.Controls.Find("PlayListLabel_" & X - 1, False)
-                Dim NewlabeL_1 As New Label()
-                With NewlabeL_1
+                Dim newPlayListLabel As New Label()
+                With newPlayListLabel
                     .MaximumSize = PlayListLabel_0.MaximumSize
                     .Parent = PlayListPanel
 
