@@ -465,9 +465,9 @@ Partial Public Class frmCS
                     ' target tile's Tag and in the save button's Tag.
                     PlayListArray(UBound(PlayListArray)) = PlayListArray(UBound(PlayListArray) - 1)
 
-                    Dim tmpFindArray As tChannels = GetSearchArrayObject(FinalSearchDragSource.name)
-                    PlayListArray(UBound(PlayListArray) - 1).ChannelName = tmpFindArray.ChannelName
-                    PlayListArray(UBound(PlayListArray) - 1).ChannelURL = tmpFindArray.ChannelURL
+                    Dim tmpVideo As tChannels = GetSearchArrayObject(FinalSearchDragSource.name)
+                    PlayListArray(UBound(PlayListArray) - 1).ChannelName = tmpVideo.ChannelName
+                    PlayListArray(UBound(PlayListArray) - 1).ChannelURL = tmpVideo.ChannelURL
                     PlayListArray(UBound(PlayListArray) - 1).LinkURL = ""
                     PlayListArray(UBound(PlayListArray) - 1).LinkURLDescription = ""
                     PlayListArray(UBound(PlayListArray) - 1).ChannelAudioOnly = 0
@@ -477,7 +477,7 @@ Partial Public Class frmCS
                     ' For "<ITEMID>17</ITEMID>" at 0, the length is 10 - 0 - 8 = 2, giving "17".
                     PlayListArray(UBound(PlayListArray) - 1).ChannelID = Mid(strPlayListChunck, strPlayListChunck.IndexOf("<ITEMID>") + 9, strPlayListChunck.IndexOf("</ITEMID") - strPlayListChunck.IndexOf("<ITEMID>") - 8)
                     PlayListArray(UBound(PlayListArray) - 1).DisplayIndex = 0
-                    PlayListArray(UBound(PlayListArray) - 1).ThumbNailUrl = tmpFindArray.ThumbNailUrl
+                    PlayListArray(UBound(PlayListArray) - 1).ThumbNailUrl = tmpVideo.ThumbNailUrl
                     PlayListArray(UBound(PlayListArray) - 1).ThumbNail = Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & strVideoID & ".jpg"
 
                     PlayListArray(UBound(PlayListArray) - 1).ChannelLocalUrl = Application.StartupPath & "\users\" & CurrentUser.DBID & "\" & strVideoID & ".tmp"

@@ -27,16 +27,16 @@ Partial Public Class frmCS
     Private Sub PlayListItemMenu_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlayListItemMenu_Delete.Click
         If MyPlayLists.Items.Count = 0 Then Exit Sub
         If PlayListItemMenu_Delete.Tag < 0 Then Exit Sub
-        Dim FoundPanel As Array
-        FoundPanel = (frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & PlayListItemMenu_Delete.Tag, False))
-        If FoundPanel(0).tag = -1 Then Exit Sub
+        Dim FoundControl As Array
+        FoundControl = (frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & PlayListItemMenu_Delete.Tag, False))
+        If FoundControl(0).tag = -1 Then Exit Sub
         If InetPlayList.StillExecuting Then
             MsgBox("Updating Database, Please try again", MsgBoxStyle.OkOnly)
         Else
             Dim sPlayListId As String = Mid$(MyPlayLists.SelectedItem.tag, _
             MyPlayLists.SelectedItem.tag.ToString.LastIndexOf("\") + 2)
             sPlayListId = Mid$(sPlayListId, 1, sPlayListId.Length - 4)
-            Dim sPlayListItemId As String = PlayListArray(FoundPanel(0).tag).ChannelID
+            Dim sPlayListItemId As String = PlayListArray(FoundControl(0).tag).ChannelID
             InetPlayList.Execute("http://www.media" & URLInsert & "hub.example/mediaconnect/deletevideofromplaylist.php?id=" & CurrentUser.UserID & "&p=" & CurrentUser.UserPwd & "&playlistid=" & sPlayListId & "&playlistitemid=" & sPlayListItemId & "&mac=" & CurrentUser.MacAddress, "POST", "", "")
         End If
     End Sub
