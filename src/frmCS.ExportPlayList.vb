@@ -33,11 +33,11 @@ Partial Public Class frmCS
         If k(0).tag = -1 Then Exit Sub
 
         Dim m As Integer
-        Dim ScreenString As String = ""
+        Dim OutputParam As String = ""
         Dim it As String = ""
         Dim OutString As String = ""
         Dim Extension As String = ""
-        Dim MingNumber As Integer = 0
+        Dim ItemNumber As Integer = 0
 
 
         For m = 1 To MyPlayLists.Text.Length
@@ -58,7 +58,7 @@ Partial Public Class frmCS
                 Extension = ".avi"
 
 
-                ScreenString = " -acodec adpcm_ima_wav "
+                OutputParam = " -acodec adpcm_ima_wav "
 
 
 
@@ -77,7 +77,7 @@ Partial Public Class frmCS
 
             Case "sweexblizzard"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblizzard\" & it
-                ScreenString = " -vcodec mpeg4 -acodec aac "
+                OutputParam = " -vcodec mpeg4 -acodec aac "
                 Extension = ".mp4"
 
                 If Directory.Exists(Application.StartupPath & "\sweexblizzard\" & it) = False Then
@@ -95,7 +95,7 @@ Partial Public Class frmCS
 
             Case "sweexblaze"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblaze\" & it
-                ScreenString = " -vtag XVID "
+                OutputParam = " -vtag XVID "
                 Extension = ".avi"
 
                 If Directory.Exists(Application.StartupPath & "\sweexblaze\" & it) = False Then
@@ -116,7 +116,7 @@ Partial Public Class frmCS
             Case "itunes"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\itunes\" & it
 
-                ScreenString = " -vcodec mpeg4 -acodec aac "
+                OutputParam = " -vcodec mpeg4 -acodec aac "
                 Extension = ".mp4"
 
 
@@ -139,7 +139,7 @@ Partial Public Class frmCS
             Case "quicktime"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\quicktime\" & it
 
-                ScreenString = " "
+                OutputParam = " "
                 Extension = ".mov"
 
 
@@ -161,7 +161,7 @@ Partial Public Class frmCS
             Case "mp3"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\mp3\" & it
 
-                ScreenString = " "
+                OutputParam = " "
                 Extension = ".mp3"
 
 
@@ -184,7 +184,7 @@ Partial Public Class frmCS
             Case "wav"
                 ExportFolderDialog.SelectedPath = Application.StartupPath & "\wav\" & it
 
-                ScreenString = " "
+                OutputParam = " "
                 Extension = ".wav"
 
 
@@ -207,7 +207,7 @@ Partial Public Class frmCS
         End Select
 
         Dim frmDE As frmDownLoadExport
-        k = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & MingNumber, False)
+        k = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & ItemNumber, False)
         If k(0).tag > -1 Then
             frmDE = New frmDownLoadExport
         End If
@@ -247,21 +247,21 @@ Partial Public Class frmCS
 
             File.WriteAllText(OutString, "empty")
 
-            frmDE.AddDownLoad(PlayListArray(k(0).tag).ChannelURL, PlayListArray(k(0).tag).ChannelLocalUrl, ScreenString, PlayListArray(k(0).tag).ChannelName, OutString, True)
+            frmDE.AddDownLoad(PlayListArray(k(0).tag).ChannelURL, PlayListArray(k(0).tag).ChannelLocalUrl, OutputParam, PlayListArray(k(0).tag).ChannelName, OutString, True)
 
 
             frmDE.Text = "Exporting " & MyPlayLists.Text
             frmDE.Show()
 
-            MingNumber += 1
-            k = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & MingNumber, False)
+            ItemNumber += 1
+            k = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & ItemNumber, False)
             If k.Length = 0 Then
                 Exit Do
             End If
         Loop
 
 
-        If MingNumber > 0 Then
+        If ItemNumber > 0 Then
             frmDE.StartTimer.Start()
         End If
 
@@ -452,7 +452,7 @@ Partial Public Class frmCS
     End Sub
 
     Private Sub InetHistory_StateChanged(ByVal sender As Object, ByVal e As AxInetCtlsObjects.DInetEvents_StateChangedEvent) Handles InetHistory.StateChanged
-        Dim tst
+        Dim Chunk
         Dim retvalue As String = ""
         Dim response As String = ""
         Dim Finished As Boolean = False
@@ -465,10 +465,10 @@ Partial Public Class frmCS
 
 
 
-                tst = InetHistory.GetChunk(1024)
-                Do While Len(tst) > 0
-                    retvalue &= tst
-                    tst = InetHistory.GetChunk(1024)
+                Chunk = InetHistory.GetChunk(1024)
+                Do While Len(Chunk) > 0
+                    retvalue &= Chunk
+                    Chunk = InetHistory.GetChunk(1024)
 
 
                 Loop
