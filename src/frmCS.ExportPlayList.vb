@@ -34,7 +34,7 @@ Partial Public Class frmCS
 
         Dim m As Integer
         Dim OutputParam As String = ""
-        Dim it As String = ""
+        Dim FolderName As String = ""
         Dim OutString As String = ""
         Dim Extension As String = ""
         Dim ItemNumber As Integer = 0
@@ -42,9 +42,9 @@ Partial Public Class frmCS
 
         For m = 1 To MyPlayLists.Text.Length
             If Mid(MyPlayLists.Text, m, 1) Like "[a-z,0-9,A-Z]" Then
-                it += Mid(MyPlayLists.Text, m, 1)
+                FolderName += Mid(MyPlayLists.Text, m, 1)
             Else
-                it += "_"
+                FolderName += "_"
             End If
         Next
 
@@ -53,7 +53,7 @@ Partial Public Class frmCS
         Select Case UnitType
 
             Case "archos"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\archos\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\archos\" & FolderName
 
                 Extension = ".avi"
 
@@ -62,45 +62,45 @@ Partial Public Class frmCS
 
 
 
-                If Directory.Exists(Application.StartupPath & "\archos\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\archos\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\archos\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\archos\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
 
                     End Try
                 End If
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\archos\" & it & "." & vbCrLf & "After export you can copy the file to the video directory on your Archos Player") = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\archos\" & FolderName & "." & vbCrLf & "After export you can copy the file to the video directory on your Archos Player") = False Then
                     Exit Sub
                 End If
 
             Case "sweexblizzard"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblizzard\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblizzard\" & FolderName
                 OutputParam = " -vcodec mpeg4 -acodec aac "
                 Extension = ".mp4"
 
-                If Directory.Exists(Application.StartupPath & "\sweexblizzard\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\sweexblizzard\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\sweexblizzard\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\sweexblizzard\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
 
                     End Try
                 End If
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\sweexblizzard\" & it & "." & vbCrLf & "After export you can copy the file to the Video directory on your Blizard Player") = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\sweexblizzard\" & FolderName & "." & vbCrLf & "After export you can copy the file to the Video directory on your Blizard Player") = False Then
                     Exit Sub
                 End If
 
             Case "sweexblaze"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblaze\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\sweexblaze\" & FolderName
                 OutputParam = " -vtag XVID "
                 Extension = ".avi"
 
-                If Directory.Exists(Application.StartupPath & "\sweexblaze\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\sweexblaze\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\sweexblaze\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\sweexblaze\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
@@ -108,21 +108,21 @@ Partial Public Class frmCS
                     End Try
                 End If
 
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\sweexblaze\" & it & "." & vbCrLf & "After export you can transfer the file your Blaze using the AMV convertor tool included on the Blaze cd") = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\sweexblaze\" & FolderName & "." & vbCrLf & "After export you can transfer the file your Blaze using the AMV convertor tool included on the Blaze cd") = False Then
                     Exit Sub
                 End If
 
 
             Case "itunes"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\itunes\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\itunes\" & FolderName
 
                 OutputParam = " -vcodec mpeg4 -acodec aac "
                 Extension = ".mp4"
 
 
-                If Directory.Exists(Application.StartupPath & "\itunes\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\itunes\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\itunes\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\itunes\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
@@ -131,21 +131,21 @@ Partial Public Class frmCS
                 End If
 
 
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\itunes\" & it & "." & vbCrLf & "You have chosen to export to format compatible with iTunes. In your iTunes software choose ""File""..and then ""Add File to Library"" from the drop down menu.") = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\itunes\" & FolderName & "." & vbCrLf & "You have chosen to export to format compatible with iTunes. In your iTunes software choose ""File""..and then ""Add File to Library"" from the drop down menu.") = False Then
                     Exit Sub
                 End If
 
 
             Case "quicktime"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\quicktime\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\quicktime\" & FolderName
 
                 OutputParam = " "
                 Extension = ".mov"
 
 
-                If Directory.Exists(Application.StartupPath & "\quicktime\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\quicktime\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\quicktime\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\quicktime\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
@@ -154,20 +154,20 @@ Partial Public Class frmCS
                 End If
 
 
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\quicktime\" & it) = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\quicktime\" & FolderName) = False Then
                     Exit Sub
                 End If
 
             Case "mp3"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\mp3\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\mp3\" & FolderName
 
                 OutputParam = " "
                 Extension = ".mp3"
 
 
-                If Directory.Exists(Application.StartupPath & "\mp3\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\mp3\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\mp3\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\mp3\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
@@ -176,21 +176,21 @@ Partial Public Class frmCS
                 End If
 
 
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\mp3\" & it) = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\mp3\" & FolderName) = False Then
                     Exit Sub
                 End If
 
 
             Case "wav"
-                ExportFolderDialog.SelectedPath = Application.StartupPath & "\wav\" & it
+                ExportFolderDialog.SelectedPath = Application.StartupPath & "\wav\" & FolderName
 
                 OutputParam = " "
                 Extension = ".wav"
 
 
-                If Directory.Exists(Application.StartupPath & "\wav\" & it) = False Then
+                If Directory.Exists(Application.StartupPath & "\wav\" & FolderName) = False Then
                     Try
-                        Directory.CreateDirectory(Application.StartupPath & "\wav\" & it)
+                        Directory.CreateDirectory(Application.StartupPath & "\wav\" & FolderName)
                     Catch ex As Exception
                         MsgBox("The export folder could not be created" & vbCrLf & ex.Message)
                         Exit Sub
@@ -199,7 +199,7 @@ Partial Public Class frmCS
                 End If
 
 
-                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\wav\" & it) = False Then
+                If Routines.Msgbox_Once("Your files will be stored in " & Application.StartupPath & "\wav\" & FolderName) = False Then
                     Exit Sub
                 End If
 
@@ -226,7 +226,7 @@ Partial Public Class frmCS
                 End If
             Next
 
-            OutString = Application.StartupPath & "\" & UnitType & "\" & it & "\" & OutString & Extension
+            OutString = Application.StartupPath & "\" & UnitType & "\" & FolderName & "\" & OutString & Extension
 
             If Mid(UnitType, 1, 3) <> "psp" Then
 
