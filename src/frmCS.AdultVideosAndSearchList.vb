@@ -244,7 +244,7 @@ Partial Public Class frmCS
     End Sub
 
     ''' <summary>
-    ''' Frames the search tile, as PLayListItem_Click does for the strip. Hovering runs it too,
+    ''' Frames the search tile, as PlayListItem_Click does for the strip. Hovering runs it too,
     ''' like the strip; the tile's title shows through PlayItemToolTip.
     ''' </summary>
     Private Sub SearchList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchList_0.Click, SearchList_1.Click, SearchList_2.Click, _

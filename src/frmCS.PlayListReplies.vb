@@ -364,7 +364,7 @@ Partial Public Class frmCS
                         ' Tag -1 marks a tile not yet bound to a PlayListArray entry. The "VIDEO
                         ' CHANGED OK" branch checks for this.
                         .Tag = -1
-                        AddHandler .Click, AddressOf PLayListItem_Click
+                        AddHandler .Click, AddressOf PlayListItem_Click
                         AddHandler .DoubleClick, AddressOf PlayListItem_DoubleClick
                         AddHandler .DragEnter, AddressOf PlayListItem_DragEnter
                         AddHandler .DragDrop, AddressOf PlayListItem_DragDrop

@@ -152,7 +152,7 @@ Partial Public Class frmCS
                     End If
 
                     ' establish event triggers
-                    AddHandler .Click, AddressOf PLayListItem_Click
+                    AddHandler .Click, AddressOf PlayListItem_Click
                     AddHandler .DoubleClick, AddressOf PlayListItem_DoubleClick
                     AddHandler .DragEnter, AddressOf PlayListItem_DragEnter
                     AddHandler .DragDrop, AddressOf PlayListItem_DragDrop
@@ -160,7 +160,7 @@ Partial Public Class frmCS
                     AddHandler .DragOver, AddressOf PlayList_DragOver
                     ' Hovering runs the same handler as clicking, so hovering over an item also
                     ' selects it.
-                    AddHandler .MouseHover, AddressOf PLayListItem_Click
+                    AddHandler .MouseHover, AddressOf PlayListItem_Click
                     .BackgroundImageLayout = ImageLayout.Zoom
                     .BorderStyle = Windows.Forms.BorderStyle.FixedSingle
                     .AllowDrop = True
@@ -401,7 +401,7 @@ Partial Public Class frmCS
     ''' A tag below zero marks an empty cell, which cannot be selected. The selected index is taken
     ''' from the digits after "_" in the control name, not from the tag.
     ''' </summary>
-    Private Sub PLayListItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlayList_0.MouseHover, PlayList_0.Click
+    Private Sub PlayListItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlayList_0.MouseHover, PlayList_0.Click
         ' is item enabled?
         If sender.Tag < 0 Then Exit Sub
 
