@@ -30,8 +30,8 @@ Partial Module TvModule
                 mySelectedIndices.Clear()
                 mySelectedIndices.Add(holdlong + 1)
             End If
-            Dim urlstr As Long
-            urlstr = frmCSWindow.ChannelsByName.SelectedItems.Item(0).Tag.ToString
+            Dim ChannelIndex As Long
+            ChannelIndex = frmCSWindow.ChannelsByName.SelectedItems.Item(0).Tag.ToString
         ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "radio" Then
             If frmCSWindow.RadioView.Items.Count = 0 Then Return
             Dim mySelectedIndices As ListView.SelectedIndexCollection = New ListView.SelectedIndexCollection(frmCSWindow.RadioView)
@@ -64,14 +64,14 @@ Partial Module TvModule
             End If
         ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "video" Then
 
-            Dim itemz As Array
+            Dim tiles As Array
             If frmCSWindow.SelectedPlayListItem > -1 Then
                 ' Play-list rows are controls named "PlayList_" plus their index, e.g.
                 ' "PlayList_4". A next row whose Tag is -1 or lower counts as no entry, so the
                 ' index wraps to 0.
-                itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (frmCSWindow.SelectedPlayListItem + 1), False)
-                If itemz.Length > 0 Then
-                    If itemz(0).tag > -1 Then
+                tiles = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (frmCSWindow.SelectedPlayListItem + 1), False)
+                If tiles.Length > 0 Then
+                    If tiles(0).tag > -1 Then
                         frmCSWindow.SelectedPlayListItem += 1
                     Else
                         frmCSWindow.SelectedPlayListItem = 0
@@ -81,14 +81,14 @@ Partial Module TvModule
                 End If
 
                 ' Looked up again because the index may just have wrapped to 0.
-                itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)
-                If itemz.Length > 0 Then frmCSWindow.PlayListPanel.ScrollControlIntoView(itemz(0))
+                tiles = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)
+                If tiles.Length > 0 Then frmCSWindow.PlayListPanel.ScrollControlIntoView(tiles(0))
 
             ElseIf frmCSWindow.SelectedSearchListItem > -1 Then
                 ' Same rule as the play list, used only when no play-list row is selected.
-                itemz = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (frmCSWindow.SelectedSearchListItem + 1), False)
-                If itemz.Length > 0 Then
-                    If itemz(0).tag > -1 Then
+                tiles = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (frmCSWindow.SelectedSearchListItem + 1), False)
+                If tiles.Length > 0 Then
+                    If tiles(0).tag > -1 Then
                         frmCSWindow.SelectedSearchListItem += 1
                     Else
                         frmCSWindow.SelectedSearchListItem = 0
@@ -196,29 +196,29 @@ Partial Module TvModule
         ElseIf frmCSWindow.TabControl1.SelectedTab.Tag.ToString = "video" Then
             ' As in Button1_Click, the play list first. Before tile 0 it wraps to the last tile
             ' whose Tag holds an entry, found by walking on while the next tile has one.
-            Dim itemz As Array
+            Dim tiles As Array
             Dim last As Integer = 0
             If frmCSWindow.SelectedPlayListItem > -1 Then
                 If frmCSWindow.SelectedPlayListItem > 0 Then
                     frmCSWindow.SelectedPlayListItem -= 1
                 Else
-                    itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
-                    Do While itemz.Length > 0 AndAlso itemz(0).tag > -1
+                    tiles = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
+                    Do While tiles.Length > 0 AndAlso tiles(0).tag > -1
                         last += 1
-                        itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
+                        tiles = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & (last + 1), False)
                     Loop
                     frmCSWindow.SelectedPlayListItem = last
                 End If
-                itemz = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)
-                If itemz.Length > 0 Then frmCSWindow.PlayListPanel.ScrollControlIntoView(itemz(0))
+                tiles = frmCSWindow.PlayListPanel.Controls.Find("PlayList_" & frmCSWindow.SelectedPlayListItem, False)
+                If tiles.Length > 0 Then frmCSWindow.PlayListPanel.ScrollControlIntoView(tiles(0))
             ElseIf frmCSWindow.SelectedSearchListItem > -1 Then
                 If frmCSWindow.SelectedSearchListItem > 0 Then
                     frmCSWindow.SelectedSearchListItem -= 1
                 Else
-                    itemz = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
-                    Do While itemz.Length > 0 AndAlso itemz(0).tag > -1
+                    tiles = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
+                    Do While tiles.Length > 0 AndAlso tiles(0).tag > -1
                         last += 1
-                        itemz = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
+                        tiles = frmCSWindow.SearchListPanel.Controls.Find("SearchList_" & (last + 1), False)
                     Loop
                     frmCSWindow.SelectedSearchListItem = last
                 End If
@@ -412,14 +412,14 @@ Partial Module TvModule
     End Sub
 
     Friend Sub AboutValneNiaToolStripMenuItem_Click()
-        Dim aaba As New frmAboutValneNia
+        Dim aboutform As New frmAboutValneNia
         If QTI Then
-            aaba.TopMost = frmTVQT.TopMost
+            aboutform.TopMost = frmTVQT.TopMost
         Else
-            aaba.TopMost = frmTV.TopMost
+            aboutform.TopMost = frmTV.TopMost
         End If
-        aaba.ShowDialog()
-        aaba.Dispose()
+        aboutform.ShowDialog()
+        aboutform.Dispose()
     End Sub
 
     ''' <summary>
