@@ -345,15 +345,15 @@ Partial Module TvModule
     Friend Sub TvBox_PlayStateChange(ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent)
 
 
-        If e.newState = 3 Then ' Playing
+        If e.newState = WMPLib.WMPPlayState.wmppsPlaying Then
             WaitForReady = False
         End If
 
-        If e.newState = 8 Then
+        If e.newState = WMPLib.WMPPlayState.wmppsMediaEnded Then
             WaitForReady = True
         End If
 
-        If e.newState = 10 And WaitForReady = True Then
+        If e.newState = WMPLib.WMPPlayState.wmppsReady And WaitForReady = True Then
             ' Cleared first so a second Ready does not advance twice.
             WaitForReady = False
             If frmCSWindow.TabControl1.SelectedTab.Tag = "videocodes" Then
