@@ -239,8 +239,8 @@ Partial Module TvModule
         End If
     End Sub
     Public Function GetSearchArrayObject(ByVal SearchListName As String) As tChannels
-        Dim LabelText As Integer
-        LabelText = CInt(Val(Mid(SearchListName, SearchListName.IndexOf("_") + 2)))
-        GetSearchArrayObject = frmCSWindow.VideoArray(LabelText)
+        Dim ItemIndex As Integer
+        ItemIndex = CInt(Val(Mid(SearchListName, SearchListName.IndexOf("_") + 2)))
+        GetSearchArrayObject = frmCSWindow.VideoArray(ItemIndex)
     End Function
 End Module
