@@ -225,7 +225,7 @@ Public Class frmStart
     End Sub
 
     Private Sub InetCheckUser_StateChanged(ByVal sender As Object, ByVal e As AxInetCtlsObjects.DInetEvents_StateChangedEvent) Handles InetCheckUser.StateChanged
-        Dim strBateau As String
+        Dim sChunk As String
         Dim sData As String = ""
         Select Case e.state ' returns the current process being executed
             Case 11 ' An error has occurred. 
@@ -235,11 +235,11 @@ Public Class frmStart
                     DisplayLoginScreen()
                 End If
             Case 12 ' A transaction is complete
-                strBateau = InetCheckUser.GetChunk(WM_USER, 0) ' collects the info from the checkuser transaction
-                Do While Len(strBateau) > 0 ' if info
-                    sData = sData & strBateau
+                sChunk = InetCheckUser.GetChunk(WM_USER, 0) ' collects the info from the checkuser transaction
+                Do While Len(sChunk) > 0 ' if info
+                    sData = sData & sChunk
                     Application.DoEvents()
-                    strBateau = InetCheckUser.GetChunk(WM_USER, 0)
+                    sChunk = InetCheckUser.GetChunk(WM_USER, 0)
                 Loop
                 If sData.Contains("<OK>") Then
                     CurrentUser.DBID = Mid(sData, InStr(sData, "<IDENT>") + 7)
@@ -250,22 +250,22 @@ Public Class frmStart
                         DefaultVideo = Mid(sData, InStr(sData, "<DEFAULTVIDEO>") + 14)
                         DefaultVideo = Mid(DefaultVideo, 1, InStr(DefaultVideo, "</DEFAULTVIDEO>") - 1)
                     End If
-                    Dim cntGTO As Long = 0
+                    Dim cnt As Long = 0
                     Do
-                        If GetSetting("valnenia", "profile", "email" & CStr(cntGTO), "") = "" Then
+                        If GetSetting("valnenia", "profile", "email" & CStr(cnt), "") = "" Then
                             If CurrentUser.DBID = "" Then CurrentUser.DBID = "1"
-                            SaveSetting("valnenia", "profile", "email" & CStr(cntGTO), EncryptStuff(CurrentUser.UserEmail))
-                            SaveSetting("valnenia", "profile", "pp" & CStr(cntGTO), EncryptStuff(CurrentUser.UserPwd))
-                            SaveSetting("valnenia", "profile", "pdbid" & CStr(cntGTO), EncryptStuff(CurrentUser.DBID))
+                            SaveSetting("valnenia", "profile", "email" & CStr(cnt), EncryptStuff(CurrentUser.UserEmail))
+                            SaveSetting("valnenia", "profile", "pp" & CStr(cnt), EncryptStuff(CurrentUser.UserPwd))
+                            SaveSetting("valnenia", "profile", "pdbid" & CStr(cnt), EncryptStuff(CurrentUser.DBID))
                             Exit Do
                         End If
-                        If DecryptStuff(GetSetting("valnenia", "profile", "email" & CStr(cntGTO), "")) = CurrentUser.UserEmail Then
-                            SaveSetting("valnenia", "profile", "email" & CStr(cntGTO), EncryptStuff(CurrentUser.UserEmail))
-                            SaveSetting("valnenia", "profile", "pp" & CStr(cntGTO), EncryptStuff(CurrentUser.UserPwd))
-                            SaveSetting("valnenia", "profile", "pdbid" & CStr(cntGTO), EncryptStuff(CurrentUser.DBID))
+                        If DecryptStuff(GetSetting("valnenia", "profile", "email" & CStr(cnt), "")) = CurrentUser.UserEmail Then
+                            SaveSetting("valnenia", "profile", "email" & CStr(cnt), EncryptStuff(CurrentUser.UserEmail))
+                            SaveSetting("valnenia", "profile", "pp" & CStr(cnt), EncryptStuff(CurrentUser.UserPwd))
+                            SaveSetting("valnenia", "profile", "pdbid" & CStr(cnt), EncryptStuff(CurrentUser.DBID))
                             Exit Do
                         End If
-                        cntGTO += 1
+                        cnt += 1
                     Loop
                     Dim UsersFolder As String = Application.StartupPath & "\users"
                     Dim UserFolder As String = UsersFolder & "\" & CurrentUser.DBID
