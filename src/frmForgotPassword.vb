@@ -34,13 +34,11 @@ Public Class frmForgotPassword
         Dim ServerResponse As String = ""
 
         Select Case e.state
-            ' In the Internet Transfer Control, state 11 is an error and 12 means the whole
-            ' response has arrived.
-            Case 11
+            Case icError
                 MsgBox("Could not Connect to Server, check your internet settings and try again")
                 btnResend.Enabled = True
                 btnCancel.Enabled = True
-            Case 12
+            Case icResponseCompleted
                 PageData = InetCheckUser.GetChunk(1024)
                 ' GetChunk returns an empty string once the reply has been read completely.
                 Do While Len(PageData) > 0

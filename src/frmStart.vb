@@ -228,13 +228,13 @@ Public Class frmStart
         Dim sChunk As String
         Dim sData As String = ""
         Select Case e.state ' returns the current process being executed
-            Case 11 ' An error has occurred. 
+            Case icError ' An error has occurred. 
                 If MsgBox("Could not Connect to Server" & vbNewLine & "Do you want to play back your local videos instead?", MsgBoxStyle.YesNo) = vbYes Then
                     CheckUserNameOffline()
                 Else
                     DisplayLoginScreen()
                 End If
-            Case 12 ' A transaction is complete
+            Case icResponseCompleted ' A transaction is complete
                 sChunk = InetCheckUser.GetChunk(WM_USER, 0) ' collects the info from the checkuser transaction
                 Do While Len(sChunk) > 0 ' if info
                     sData = sData & sChunk
