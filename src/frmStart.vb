@@ -235,11 +235,11 @@ Public Class frmStart
                     DisplayLoginScreen()
                 End If
             Case icResponseCompleted ' A transaction is complete
-                sChunk = InetCheckUser.GetChunk(WM_USER, 0) ' collects the info from the checkuser transaction
+                sChunk = InetCheckUser.GetChunk(1024, 0) ' collects the info from the checkuser transaction
                 Do While Len(sChunk) > 0 ' if info
                     sData = sData & sChunk
                     Application.DoEvents()
-                    sChunk = InetCheckUser.GetChunk(WM_USER, 0)
+                    sChunk = InetCheckUser.GetChunk(1024, 0)
                 Loop
                 If sData.Contains("<OK>") Then
                     CurrentUser.DBID = Mid(sData, InStr(sData, "<IDENT>") + 7)
