@@ -318,7 +318,7 @@ Public Class frmJalsaRelAccount
 
         Dim retString As String = ""
         Dim oceanurl As String
-        Dim kc As Boolean
+        Dim boolPass As Boolean
 
 
         oceanurl = "http://www.dir" & URLInsert & "svc.example/connect/directory_update.asp?ID=" & UrlEncode(OceanID)
@@ -355,14 +355,14 @@ Public Class frmJalsaRelAccount
         Catch
         End Try
 
-        kc = True
+        boolPass = True
 
         If tstring = "" Then
-            kc = False
+            boolPass = False
         End If
 
         If InStr(tstring, "<RESPONSE>") = 0 Then
-            kc = False
+            boolPass = False
         End If
 
         If InStr(tstring, "<RESPONSE>OK</RESPONSE>") > 0 Then
@@ -370,12 +370,12 @@ Public Class frmJalsaRelAccount
             If InStr(tstring, "<RESPONSE>ERROR</RESPONSE>") > 0 Then
                 retString = "If you used this id before, then you have entered an invalid password and/or email address." & vbCrLf & "If you are entering a new ID then this ID/and or email address already exists."
             Else
-                kc = False
+                boolPass = False
             End If
         End If
 
 
-        If kc = False Then
+        If boolPass = False Then
 
             retString = "Could not connect to internet, please check connection"
 
