@@ -350,7 +350,7 @@ Public Class frmJalsaRelAccount
         Dim tstring As String
         tstring = ""
         Try
-            tstring = AxInet1.OpenURL(oceanurl, 0)
+            tstring = AxInet1.OpenURL(oceanurl, icString)
 
         Catch
         End Try
@@ -401,7 +401,7 @@ Public Class frmJalsaRelAccount
         Dim tstring As String
         tstring = ""
         Try
-            tstring = AxInet1.OpenURL(oceanurl, 0)
+            tstring = AxInet1.OpenURL(oceanurl, icString)
         Catch
 
         End Try
@@ -459,7 +459,7 @@ Public Class frmJalsaRelAccount
         Dim tstring As String
         tstring = ""
         Try
-            tstring = AxInet1.OpenURL(oceanurl, 0)
+            tstring = AxInet1.OpenURL(oceanurl, icString)
         Catch
 
         End Try
