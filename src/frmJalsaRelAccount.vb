@@ -36,7 +36,6 @@ Public Class frmJalsaRelAccount
         Dim tString As String
         Dim intFileNo As Integer
         Dim q As Short
-        Dim ccString As String
         Dim ccValue As Long
 
         q = CShort(GetSetting("JalsaRelVOIP", "JalsaRelProfile", "profilegender", "0"))
@@ -131,9 +130,8 @@ Public Class frmJalsaRelAccount
                 tString = Mid(tString, InStr(tString, Chr(9)) + 1)
 
                 tString = Trim(tString)
-                ccString = tString
 
-                ProfileCountry.Items.Add(ccString)
+                ProfileCountry.Items.Add(tString)
                 SetItemData(ProfileCountry, ProfileCountry.Items.Count - 1, CInt(a))
 
             Loop
@@ -167,9 +165,8 @@ Public Class frmJalsaRelAccount
                 a = CLng(Val(tString))
                 tString = Mid(tString, InStr(tString, Chr(9)) + 1)
                 tString = Trim(tString)
-                ccString = tString
 
-                ProfileLanguage.Items.Add(ccString)
+                ProfileLanguage.Items.Add(tString)
                 SetItemData(ProfileLanguage, ProfileLanguage.Items.Count - 1, CInt(a))
 
             Loop
