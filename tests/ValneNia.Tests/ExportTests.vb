@@ -152,7 +152,7 @@ Public Class ExportTests
             IO.File.WriteAllText(f, "an earlier export")
         Next
         ' Should the name search go round, the earlier copies are taken away after a while so the test ends.
-        Using unblock As New Threading.Timer(Sub() Array.ForEach(copies, AddressOf IO.File.Delete), Nothing, 15000, -1), answers As New Answering
+        Using unblock As New Threading.Timer(Sub() Array.ForEach(copies, AddressOf IO.File.Delete), Nothing, 15000, Threading.Timeout.Infinite), answers As New Answering
             Browser.PlayListItemMenu_Delete.Tag = 0
             Browser.Menu_ExportVideo_Archos.PerformClick()
             Assert.True(Dialogs.WaitFor(Function() Not Busy(), 60))
