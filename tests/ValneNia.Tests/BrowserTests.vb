@@ -207,7 +207,7 @@ Public Class BrowserTests
         ' A page number past the last one, typed and entered, shows the last page.
         SearchRadio("")
         frmCSWindow.CurrentRadioBlock.Text = "4"
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmCSWindow.CurrentRadioBlock, {New KeyPressEventArgs(ChrW(13))})
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmCSWindow.CurrentRadioBlock, {New KeyPressEventArgs(ChrW(Keys.Enter))})
         Assert.True(Dialogs.WaitFor(Function() Not frmCSWindow.InetRadio.StillExecuting AndAlso frmCSWindow.RadioView.Items.Count = 8))
         Assert.Equal("1", frmCSWindow.CurrentRadioBlock.Text)
     End Sub

@@ -155,7 +155,7 @@ Public Class VideoPageTests
         Assert.Equal(DemoPage1, Titles())
 
         Browser.MyCurrentVideoBlock.Text = "2"
-        Raise(Browser.MyCurrentVideoBlock, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Raise(Browser.MyCurrentVideoBlock, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
         Assert.True(Dialogs.WaitFor(Function() Not Browser.LoadingPicture.Visible))
         Assert.Equal({"Rainy night city walk"}, Titles())
     End Sub
