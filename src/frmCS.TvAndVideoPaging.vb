@@ -102,7 +102,7 @@ Partial Public Class frmCS
     Private Sub BtnAddTV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddTV.Click
         Dim myurl As String
         Dim x As Integer
-        Dim Page As Integer = 0
+        Dim DataType As Integer = 0
         Dim data As String
 
         If TVView.Items.Count = 0 Then Exit Sub
@@ -146,7 +146,7 @@ Partial Public Class frmCS
                 myurl = myurl & "&cid=" & TVArray(CLng(TVView.SelectedItems(x).Tag)).ChannelID
 
                 Try
-                    data = InetTV.OpenURL(myurl, Page)
+                    data = InetTV.OpenURL(myurl, DataType)
                 Catch exp As Exception
 
                     MsgBox("Could not add channel, please check your internet connection and try again")
