@@ -20,7 +20,7 @@ Partial Class frmCS
         Me.InetHistory = New AxInetCtlsObjects.AxInet
         Me.Label8 = New System.Windows.Forms.Label
         Me.Label48 = New System.Windows.Forms.Label
-        Me.label99999 = New System.Windows.Forms.Label
+        Me.MySpaceLabel = New System.Windows.Forms.Label
         Me.Content_Spread_MySpace = New System.Windows.Forms.HScrollBar
         Me.InetVideos3 = New AxInetCtlsObjects.AxInet
         Me.Label45 = New System.Windows.Forms.Label
@@ -516,7 +516,7 @@ Partial Class frmCS
         Me.VideoPage.Controls.Add(Me.InetHistory)
         Me.VideoPage.Controls.Add(Me.Label8)
         Me.VideoPage.Controls.Add(Me.Label48)
-        Me.VideoPage.Controls.Add(Me.label99999)
+        Me.VideoPage.Controls.Add(Me.MySpaceLabel)
         Me.VideoPage.Controls.Add(Me.Content_Spread_MySpace)
         Me.VideoPage.Controls.Add(Me.InetVideos3)
         Me.VideoPage.Controls.Add(Me.Label45)
@@ -595,15 +595,15 @@ Partial Class frmCS
         Me.Label48.TabIndex = 196
         Me.Label48.Text = "-"
         '
-        'label99999
+        'MySpaceLabel
         '
-        Me.label99999.AutoSize = True
-        Me.label99999.ForeColor = System.Drawing.Color.Black
-        Me.label99999.Location = New System.Drawing.Point(331, 308)
-        Me.label99999.Name = "label99999"
-        Me.label99999.Size = New System.Drawing.Size(55, 13)
-        Me.label99999.TabIndex = 195
-        Me.label99999.Text = "MySpace:"
+        Me.MySpaceLabel.AutoSize = True
+        Me.MySpaceLabel.ForeColor = System.Drawing.Color.Black
+        Me.MySpaceLabel.Location = New System.Drawing.Point(331, 308)
+        Me.MySpaceLabel.Name = "MySpaceLabel"
+        Me.MySpaceLabel.Size = New System.Drawing.Size(55, 13)
+        Me.MySpaceLabel.TabIndex = 195
+        Me.MySpaceLabel.Text = "MySpace:"
         '
         'Content_Spread_MySpace
         '

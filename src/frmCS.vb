@@ -177,7 +177,7 @@ Partial Class frmCS
     Friend WithEvents InetVideos3 As AxInetCtlsObjects.AxInet
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label48 As System.Windows.Forms.Label
-    Friend WithEvents label99999 As System.Windows.Forms.Label
+    Friend WithEvents MySpaceLabel As System.Windows.Forms.Label
     Friend WithEvents Content_Spread_MySpace As System.Windows.Forms.HScrollBar
     Friend WithEvents ButtonCancelSearch As System.Windows.Forms.Button
     Friend WithEvents RenamePlayListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

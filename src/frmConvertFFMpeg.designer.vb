@@ -28,7 +28,7 @@ Partial Class frmConvertFFMpeg
         Me.Label1 = New System.Windows.Forms.Label()
         Me.SourceBox = New System.Windows.Forms.TextBox()
         Me.btnBrowseSource = New System.Windows.Forms.Button()
-        Me.btwBrowseTarget = New System.Windows.Forms.Button()
+        Me.btnBrowseTarget = New System.Windows.Forms.Button()
         Me.TargetBox = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.ConvertType = New System.Windows.Forms.ComboBox()
@@ -78,13 +78,13 @@ Partial Class frmConvertFFMpeg
         Me.btnBrowseSource.TabIndex = 26
         Me.btnBrowseSource.Text = "&Browse"
         '
-        'btwBrowseTarget
+        'btnBrowseTarget
         '
-        Me.btwBrowseTarget.Location = New System.Drawing.Point(403, 127)
-        Me.btwBrowseTarget.Name = "btwBrowseTarget"
-        Me.btwBrowseTarget.Size = New System.Drawing.Size(72, 23)
-        Me.btwBrowseTarget.TabIndex = 29
-        Me.btwBrowseTarget.Text = "&Browse"
+        Me.btnBrowseTarget.Location = New System.Drawing.Point(403, 127)
+        Me.btnBrowseTarget.Name = "btnBrowseTarget"
+        Me.btnBrowseTarget.Size = New System.Drawing.Size(72, 23)
+        Me.btnBrowseTarget.TabIndex = 29
+        Me.btnBrowseTarget.Text = "&Browse"
         '
         'TargetBox
         '
@@ -134,7 +134,7 @@ Partial Class frmConvertFFMpeg
         Me.ClientSize = New System.Drawing.Size(480, 186)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ConvertType)
-        Me.Controls.Add(Me.btwBrowseTarget)
+        Me.Controls.Add(Me.btnBrowseTarget)
         Me.Controls.Add(Me.TargetBox)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.btnBrowseSource)
@@ -156,7 +156,7 @@ Partial Class frmConvertFFMpeg
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents SourceBox As System.Windows.Forms.TextBox
     Friend WithEvents btnBrowseSource As System.Windows.Forms.Button
-    Friend WithEvents btwBrowseTarget As System.Windows.Forms.Button
+    Friend WithEvents btnBrowseTarget As System.Windows.Forms.Button
     Friend WithEvents TargetBox As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents ConvertType As System.Windows.Forms.ComboBox

@@ -102,7 +102,7 @@ Public Class frmConvertFFMpeg
         SourceBox.Text = OpenFileDialog1.FileName
     End Sub
 
-    Private Sub btwBrowseTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btwBrowseTarget.Click
+    Private Sub btwBrowseTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseTarget.Click
         ' The target name is built from the source path, so a source file is needed first.
         If Not IO.File.Exists(SourceBox.Text) Then MsgBox("Select a Source File") : Exit Sub
         SaveFileDialog1.Title = "Select Destination"
