@@ -2,7 +2,7 @@ Partial Class frmCS
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializeFeaturedAdultFavouritePages()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCS))
         Me.InetFeaturedArtist.TabIndex = 158
         Me.InetFeaturedSongs.Enabled = True

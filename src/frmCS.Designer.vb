@@ -1020,9 +1020,9 @@ Partial Class frmCS
         'SearchListLabel_1
         '
         Me.SearchListLabel_1.AutoSize = True
-        Me.InitializeComponentPart2()
-        Me.InitializeComponentPart3()
-        Me.InitializeComponentPart4()
-        Me.InitializeComponentPart5()
+        Me.InitializeVideoTvRadioPages()
+        Me.InitializeFeaturedAdultFavouritePages()
+        Me.InitializeVideoCodePage()
+        Me.FinishInitializeComponent()
     End Sub
 End Class
